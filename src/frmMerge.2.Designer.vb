@@ -1,0 +1,56 @@
+Partial Class frmMerge
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tmrRefresh As Timer
+    Friend WithEvents btnClose As Button
+    Friend WithEvents ssMerge As StatusStrip
+    Friend WithEvents ActiveListView As ListView
+    Friend WithEvents colIndexNo As ColumnHeader
+    Friend WithEvents colBookmark As ColumnHeader
+    Friend WithEvents colModified As ColumnHeader
+    Friend WithEvents colPageNo As ColumnHeader
+    Friend WithEvents colPages As ColumnHeader
+    Friend WithEvents BrowseForFiles As OpenFileDialog
+    Friend WithEvents BrowseForFolder As FolderBrowserDialog
+    Friend WithEvents btnUploadFolders As Button
+    Friend WithEvents btnUploadFiles As Button
+    Friend WithEvents ilDocs As ImageList
+    Friend WithEvents txtIndexText As TextBox
+    Friend WithEvents btnSave As Button
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents txtMergeFileName As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txtMergePath As TextBox
+    Friend WithEvents btnSelectFolder As Button
+    Friend WithEvents btnMergePDF As Button
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents btnOpenPDF As Button
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents btnMoveDown As Button
+    Friend WithEvents btnMoveUp As Button
+    Friend WithEvents btnRemove As Button
+    Friend WithEvents btnProperCase As Button
+    Friend WithEvents btnUpperCase As Button
+    Friend WithEvents btnResetCase As Button
+    Friend WithEvents slMerge As ToolStripStatusLabel
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents chkRemoveNumPrefix As CheckBox
+    Friend WithEvents chkNoBookmarks As CheckBox
+    Friend WithEvents colRotate As ColumnHeader
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents btnRotate0 As Button
+    Friend WithEvents btnRotate270 As Button
+    Friend WithEvents btnRotate180 As Button
+    Friend WithEvents btnRotate90 As Button
+    Friend WithEvents Label6 As Label
+    Friend WithEvents ttMerge As ToolTip
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents lblTotalPages As Label
+    Friend WithEvents lblTotalDocs As Label
+    Friend WithEvents GroupBox8 As GroupBox
+    Friend WithEvents btnProfileDelete As Button
+    Friend WithEvents btnProfileSave As Button
+    Friend WithEvents btnProfileLoad As Button
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmMerge
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboProfiles As System.Windows.Forms.ComboBox
+    Friend WithEvents chkAutoLoadLastProfile As System.Windows.Forms.CheckBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btnClear As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnResetBookmark As System.Windows.Forms.Button
+    Friend WithEvents lblInvalidPath As System.Windows.Forms.Label
+    Friend WithEvents lblDevelopedBy As System.Windows.Forms.Label
+    Friend WithEvents picPrilaLinLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents picPrilaLinEmail As System.Windows.Forms.PictureBox
+    Friend WithEvents llPrilaLinSupport As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnAccount As System.Windows.Forms.Button
+    Friend WithEvents btnFeatures As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents tmrIdle As System.Windows.Forms.Timer
+    Friend WithEvents slCode As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblRenmeVia1 As System.Windows.Forms.Label
+    Friend WithEvents llAdvertiserEmail As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblPhoneNo As System.Windows.Forms.Label
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents llLocationRenmeVia As System.Windows.Forms.Label
+    Friend WithEvents picLocationRenmeVia As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlFeatures As System.Windows.Forms.Panel
+    Friend WithEvents lblMotto As System.Windows.Forms.Label
+    Friend WithEvents grpAdvert As System.Windows.Forms.GroupBox
+    Friend WithEvents picSlideRight As System.Windows.Forms.PictureBox
+    Friend WithEvents picSlideLeft As System.Windows.Forms.PictureBox
+    Friend WithEvents btnSelectPDF As System.Windows.Forms.Button
+    Friend WithEvents pnlAdvert As System.Windows.Forms.Panel
+    Friend WithEvents picLogoSmall As System.Windows.Forms.PictureBox
+    Friend WithEvents picYouTube As System.Windows.Forms.PictureBox
+    Friend WithEvents picInstagram As System.Windows.Forms.PictureBox
+    Friend WithEvents picWebsite As System.Windows.Forms.PictureBox
+    Friend WithEvents llAdvertiserLogoWebsite As System.Windows.Forms.Label
+    Friend WithEvents picFacebookRenmeVia As System.Windows.Forms.PictureBox
+    Friend WithEvents llAdvertiserName As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents msMerge As MenuStrip
+    Friend WithEvents llAdvertiseHere As Label
+    Friend WithEvents picWhatsApp As PictureBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents picAdvertNext As PictureBox
+    Friend WithEvents picAdvertPrevious As PictureBox
+    Friend WithEvents pnlMottoImage As Panel
+    Friend WithEvents pnlWebSite As Panel
+    Friend WithEvents btnTest As Button
+End Class
