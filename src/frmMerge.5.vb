@@ -86,11 +86,8 @@ Partial Public Class frmMerge
                     If nSlider < 0 Then
                         nSlider = losSlider.Count - 1
 
-                        If AdvertIndex = 0 Then
-                            If Not losAdvertisers.Count < 2 Then
-                                AdvertIndex = losAdvertisers.Count - 2
-                            End If
-                        End If
+                        ' Back to the last slide of the previous sponsor: ShowNextAdvert steps on by one.
+                        AdvertIndex -= 2
 
                         ShowNextAdvert(True)
                     End If
@@ -129,12 +126,12 @@ Partial Public Class frmMerge
                                         wc.Dispose()
                                         wc = Nothing
 
-                                        pnlMottoImage.BackgroundImage = Image.FromFile(MyAdvertisersImagesFolder)
+                                        pnlMottoImage.BackgroundImage = LoadImageFile(MyAdvertisersImagesFolder)
                                     Else
                                         pnlMottoImage.BackgroundImage = My.Resources.Unavailable
                                     End If
                                 Else
-                                    pnlMottoImage.BackgroundImage = Image.FromFile(MyAdvertisersImagesFolder)
+                                    pnlMottoImage.BackgroundImage = LoadImageFile(MyAdvertisersImagesFolder)
                                 End If
                             Catch exWC As Exception
                                 ' .Net WebClient does not like files being downloaded from a 404 page with a http 200 response even when page status is logged as 404.

@@ -501,6 +501,12 @@ Module modFileSystem
         End Try
         Return False
     End Function
+    ''' <summary>
+    ''' Creates the folder and its parents; an existing folder is left as it is.
+    ''' </summary>
+    Public Sub CreateFolder(folderPath As String)
+        Directory.CreateDirectory(folderPath)
+    End Sub
     Public Function DeleteDirectory(dirPath As String, Recursive As Boolean, Optional Notify As Boolean = True) As Boolean
         Try
             DeleteDirectory = False

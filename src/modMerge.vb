@@ -261,6 +261,14 @@ Module modMerge
         End If
     End Function
 
+    ''' <summary>
+    ''' A colour given by its name, such as "White"; an unknown name gives White.
+    ''' </summary>
+    Public Function GetColorFromString(colorName As String) As Color
+        Dim namedColor As Color = Color.FromName(colorName.Trim)
+        Return If(namedColor.IsKnownColor, namedColor, Color.White)
+    End Function
+
     Public Function IsAdminUser() As Boolean
         Dim result As Boolean = False
         Try

@@ -89,6 +89,23 @@ Module modSettings
     End Function
 
     ''' <summary>
+    ''' Reads a value of Settings.xml as it is stored, without the decoding of GetAppSetting.
+    ''' </summary>
+    Public Function GetXmlFileValue(section As String, key As String, Optional defaultValue As String = "") As String
+        Dim XmlC As New XmlClass
+        XmlC.Filename = MySettingsFolder & "\Settings.xml"
+        XmlC.Root = "Main"
+        Return XmlC.ReadString(section, key, defaultValue)
+    End Function
+
+    Public Sub SetXmlFileValue(section As String, key As String, value As String)
+        Dim XmlC As New XmlClass
+        XmlC.Filename = MySettingsFolder & "\Settings.xml"
+        XmlC.Root = "Main"
+        XmlC.WriteString(section, key, value)
+    End Sub
+
+    ''' <summary>
     ''' Returns an empty list when the file is missing, fails to load, or deserializes to Nothing;
     ''' never returns Nothing.
     ''' </summary>
