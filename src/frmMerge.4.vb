@@ -527,6 +527,8 @@ Partial Public Class frmMerge
                 frm.AlertCaption = cAlert.Caption
                 frm.AlertText = cAlert.AlertText
                 frm.htmlData = cAlert.htmlData
+                ' Stored as it is shown, so the alert is shown once.
+                SetAppSetting("LastAlertID", cAlert.ID)
                 frm.ShowDialog()
                 frm.Dispose()
                 frm = Nothing

@@ -9,7 +9,8 @@ Module modMerge
     Public Property MyProfilesFolder As String = Environ("AppData") & "\SolviRa\MergeFiles\Profiles"
     Public Property MyTempFolder As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\PDF-Bookmarks"
     Public Property MyAdvertisersFolder As String = Environ("AppData") & "\SolviRa\MergeFiles\Advertisers"
-    Public Property MyPDFBookmarksOnlineURL As String = "https://alleto.co.za/wp-content/uploads/PDF-Bookmarks/"
+    ' PDF_BOOKMARKS_ONLINE_URL points the online folder elsewhere, such as at a copy on this machine.
+    Public Property MyPDFBookmarksOnlineURL As String = If(Environment.GetEnvironmentVariable("PDF_BOOKMARKS_ONLINE_URL"), "https://alleto.co.za/wp-content/uploads/PDF-Bookmarks/")
     Public Property MyAdvertisersFolderURL As String = MyPDFBookmarksOnlineURL & "Advertisers/"
     Public Property ResetApplication As Boolean = False
     Public IsWindows64bit As Boolean = False
