@@ -78,7 +78,7 @@ Partial Public Class frmMerge
             ' InvalidDocumentBackColor keep that colour.
             If e.ItemIndex Mod 2 = 0 Then
 
-                If Not e.Item.BackColor = InvalidDocumentBackColor Then
+                If Not e.Item.BackColor = InvalidDocumentBackColor AndAlso Not e.Item.BackColor = Color.Cornsilk Then
 
                     e.Item.BackColor = Color.Cornsilk
 
@@ -89,7 +89,7 @@ Partial Public Class frmMerge
 
             Else
 
-                If Not e.Item.BackColor = InvalidDocumentBackColor Then
+                If Not e.Item.BackColor = InvalidDocumentBackColor AndAlso Not e.Item.BackColor = SystemColors.Window Then
 
                     e.Item.BackColor = SystemColors.Window
 

@@ -566,7 +566,7 @@ Partial Public Class frmMerge
                     If txtMergeFileName.Text.Trim.Length = 0 Or cboProfiles.Text.Trim.Length = 0 And IsLicensed Then
                         Dim fpath As String = GetAppSetting("DefaultImportFolder", "")
                         If Not String.IsNullOrEmpty(fpath) Then
-                            Dim paths() As String = Split(fpath, "\")
+                            Dim paths() As String = Split(fpath.Replace("/", "\"), "\") ' dialogs on Linux give "/" paths
                             If paths.Count > 0 Then
                                 If txtMergeFileName.Text.Trim.Length = 0 Then
                                     ' The last segment of the import folder names the merge file

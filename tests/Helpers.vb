@@ -64,6 +64,7 @@ Public Class Dialogs
         Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f))
         If dialog Is Nothing Then Exit Sub
         handled.Add(dialog)
+        AddHandler dialog.VisibleChanged, AddressOf Hidden
         Dim field As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim text As String = If(field Is Nothing, dialog.Text, CStr(field.GetValue(dialog)))
         Messages.Add(text)
@@ -72,6 +73,14 @@ Public Class Dialogs
         Else
             Unanswered.Add(text)
             dialog.Close()
+        End If
+    End Sub
+
+    Private Sub Hidden(sender As Object, e As EventArgs)
+        Dim dialog As Form = CType(sender, Form)
+        If Not dialog.Visible Then
+            handled.Remove(dialog)
+            RemoveHandler dialog.VisibleChanged, AddressOf Hidden
         End If
     End Sub
 

@@ -86,14 +86,25 @@ Namespace Aspose.Pdf
         End Function
 
         ''' <summary>
-        ''' PDFsharp copies pages only out of a document opened for import, so the current state is
-        ''' saved to memory and read back that way.
+        ''' The document as PDF bytes. PDFsharp saves a document only once, so it is read back from
+        ''' those bytes to stay usable, as this library's documents are after a save.
         ''' </summary>
-        Friend Function ImportCopy() As PdfDocument
+        Private Function ToBytes() As Byte()
+            Dim data As Byte()
             Using buffer As New MemoryStream()
                 PdfDoc.Save(buffer, False)
-                Return Open(buffer, PdfDocumentOpenMode.Import)
+                data = buffer.ToArray()
             End Using
+            PdfDoc.Dispose()
+            PdfDoc = Open(New MemoryStream(data), PdfDocumentOpenMode.Modify)
+            Return data
+        End Function
+
+        ''' <summary>
+        ''' PDFsharp copies pages only out of a document opened for import.
+        ''' </summary>
+        Friend Function ImportCopy() As PdfDocument
+            Return Open(New MemoryStream(ToBytes()), PdfDocumentOpenMode.Import)
         End Function
 
         Public ReadOnly Property Pages As PageCollection
@@ -115,12 +126,13 @@ Namespace Aspose.Pdf
         End Property
 
         Public Sub Save(outputFileName As String)
-            PdfDoc.Save(outputFileName)
+            File.WriteAllBytes(outputFileName, ToBytes())
         End Sub
 
         Friend Sub Save(output As Stream)
+            Dim data As Byte() = ToBytes()
             output.SetLength(0)
-            PdfDoc.Save(output, False)
+            output.Write(data, 0, data.Length)
             output.Flush()
         End Sub
 
