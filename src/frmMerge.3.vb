@@ -497,6 +497,7 @@ Partial Public Class frmMerge
                             If File.Exists(pdfPath) Then
 
                                 FileName = pdfPath
+                                extension = ".pdf"
 
                             Else
 

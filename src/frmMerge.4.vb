@@ -225,6 +225,7 @@ Partial Public Class frmMerge
                                 End If
                             Else
                                 nextFile = saveAsPDF
+                                nextExt = ".pdf"
                             End If
                         End If
                     End If

@@ -63,24 +63,25 @@ Namespace Redemption
             If DownloadPictures Then html = EmbedWebPictures(html, parts)
             Dim boundary As String = "----=_NextPart_" & Guid.NewGuid().ToString("N")
             Dim mime As New StringBuilder()
-            mime.AppendLine("MIME-Version: 1.0")
-            mime.AppendLine("Content-Type: multipart/related; type=""text/html""; boundary=""" & boundary & """")
-            mime.AppendLine()
-            mime.AppendLine("--" & boundary)
-            mime.AppendLine("Content-Type: text/html; charset=""utf-8""")
-            mime.AppendLine("Content-Transfer-Encoding: base64")
-            mime.AppendLine()
-            mime.AppendLine(Convert.ToBase64String(Encoding.UTF8.GetBytes(html), Base64FormattingOptions.InsertLineBreaks))
+            Lines(mime, "MIME-Version: 1.0", "Content-Type: multipart/related; type=""text/html""; boundary=""" & boundary & """", "",
+                  "--" & boundary, "Content-Type: text/html; charset=""utf-8""", "Content-Transfer-Encoding: base64", "",
+                  Convert.ToBase64String(Encoding.UTF8.GetBytes(html), Base64FormattingOptions.InsertLineBreaks))
             For Each part As String() In parts
-                mime.AppendLine("--" & boundary)
-                mime.AppendLine("Content-Type: " & part(1) & If(String.IsNullOrEmpty(part(2)), "", "; name=""" & part(2) & """"))
-                mime.AppendLine("Content-Transfer-Encoding: base64")
-                mime.AppendLine("Content-ID: <" & part(0).Trim("<"c, ">"c) & ">")
-                mime.AppendLine()
-                mime.AppendLine(Convert.ToBase64String(Convert.FromBase64String(part(3)), Base64FormattingOptions.InsertLineBreaks))
+                Lines(mime, "--" & boundary, "Content-Type: " & part(1) & If(String.IsNullOrEmpty(part(2)), "", "; name=""" & part(2) & """"),
+                      "Content-Transfer-Encoding: base64", "Content-ID: <" & part(0).Trim("<"c, ">"c) & ">", "",
+                      Convert.ToBase64String(Convert.FromBase64String(part(3)), Base64FormattingOptions.InsertLineBreaks))
             Next
-            mime.AppendLine("--" & boundary & "--")
+            Lines(mime, "--" & boundary & "--")
             IO.File.WriteAllText(path, mime.ToString(), New UTF8Encoding(False))
+        End Sub
+
+        ''' <summary>
+        ''' MIME lines end with CR LF.
+        ''' </summary>
+        Private Shared Sub Lines(mime As StringBuilder, ParamArray text As String())
+            For Each line As String In text
+                mime.Append(line).Append(vbCrLf)
+            Next
         End Sub
 
         Private Shared Function HeaderLine(name As String, value As String) As String

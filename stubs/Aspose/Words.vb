@@ -514,7 +514,7 @@ Namespace Aspose.Words
             Select Case _format
                 Case LoadFormat.Html, LoadFormat.Mhtml
                     input = Path.Combine(_folder, "document.html")
-                    File.WriteAllText(input, HtmlWithPageSetup(), Encoding.UTF8)
+                    File.WriteAllText(input, HtmlWithPageSetup(), New UTF8Encoding(False))
                 Case LoadFormat.Unknown
                     input = Path.Combine(_folder, "document.docx")
                     WriteDocx(input)
@@ -675,7 +675,9 @@ Namespace Aspose.Words
             Dim output As String = Path.ChangeExtension(input, ".pdf")
             If File.Exists(output) Then File.Delete(output)
             Dim profile As String = New Uri(Path.Combine(Path.GetTempPath(), "aspose-standin-libreoffice")).AbsoluteUri
-            Dim info As New ProcessStartInfo("soffice", String.Format("-env:UserInstallation={0} --headless --convert-to pdf --outdir ""{1}"" ""{2}""", profile, outDir, input))
+            ' HTML is opened in Writer itself: the web view would print its text invisibly.
+            Dim filters As String = If(input.EndsWith(".html"), "--infilter=""HTML (StarWriter)"" --convert-to pdf:writer_pdf_Export", "--convert-to pdf")
+            Dim info As New ProcessStartInfo("soffice", String.Format("-env:UserInstallation={0} --headless {1} --outdir ""{2}"" ""{3}""", profile, filters, outDir, input))
             info.UseShellExecute = False
             info.RedirectStandardOutput = True
             info.RedirectStandardError = True
