@@ -194,6 +194,21 @@ Public Module TestKit
     End Function
 
     ''' <summary>
+    ''' The main window behind the licence check: once the window has read the stored key at Load,
+    ''' the test's own code sets IsLicensed, as a valid key would, and the window applies it.
+    ''' </summary>
+    Public Function OpenPro() As frmMerge
+        Dim f As New frmMerge
+        AddHandler f.Load, Sub()
+                               IsLicensed = True
+                               f.LoadApplicationDefaults()
+                           End Sub
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>
     ''' Runs a private member of the program, as its own event does.
     ''' </summary>
     Public Function Run(target As Object, member As String, ParamArray args As Object()) As Object

@@ -2,9 +2,8 @@ Imports System.Drawing.Imaging
 Imports PdfSharp.Pdf
 
 ''' <summary>
-''' PRO jobs: Word, RTF, image and Outlook documents become PDF pages. They run behind the licence
-''' check: each test sets IsLicensed in its own code after the window has loaded, as a valid key
-''' would, and the window applies it.
+''' PRO jobs: Word, RTF, image and Outlook documents become PDF pages, behind the licence check
+''' (OpenPro).
 ''' </summary>
 Public Class ProDocumentTests
     Private ReadOnly docs As String = TestFolder("pro")
@@ -12,13 +11,6 @@ Public Class ProDocumentTests
     Public Sub New()
         Fresh()
     End Sub
-
-    Private Function OpenPro() As frmMerge
-        Dim f As frmMerge = OpenMain()
-        IsLicensed = True
-        f.LoadApplicationDefaults()
-        Return f
-    End Function
 
     Private Function MakeRtf(name As String, ParamArray pages As String()) As String
         Dim filePath As String = docs & "/" & name
