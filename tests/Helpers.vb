@@ -6,16 +6,19 @@ Imports PdfSharp.Pdf.IO
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Answers the program's modal dialogs as a user would, from a timer on the test's UI thread:
-''' a message box by the text of a button, a file dialog by typing the paths and pressing Open,
-''' any other dialog by a step of the test. A dialog nobody answers is closed and noted.
+''' Answers the program's modal dialogs as a user would, from a timer on the test's UI thread. Each
+''' time a dialog comes on top (again), the next answer is given to it: a message box by the text
+''' of a button, a file dialog by typing the paths and pressing Open, any other dialog by a step of
+''' the test. A dialog that comes on top with no answer left, or stays on top for three seconds
+''' after its answer, is closed and noted as unanswered.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
 
     Private ReadOnly timer As New Timer With {.Interval = 100}
     Private ReadOnly answers As New Queue(Of Action(Of Form))
-    Private ReadOnly handled As New HashSet(Of Form)
+    Private lastTop As Form
+    Private ticksOnTop As Integer
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Unanswered As New List(Of String)
 
@@ -41,47 +44,57 @@ Public Class Dialogs
         Next
     End Sub
 
+    ''' <summary>
+    ''' A step of the test for the next dialog; an empty step waits for a dialog that closes itself.
+    ''' </summary>
     Public Sub Answer(action As Action(Of Form))
         answers.Enqueue(action)
     End Sub
 
+    ''' <summary>
+    ''' Clicks the button with this text once the timer has returned, so that a dialog the click
+    ''' opens can be answered in turn.
+    ''' </summary>
     Public Shared Sub Press(dialog As Control, buttonText As String)
         Dim button As Button = AllControls(dialog).OfType(Of Button).First(Function(b) b.Visible AndAlso b.Text.Replace("&", "").Trim = buttonText)
-        button.PerformClick()
+        dialog.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
     End Sub
 
     Public Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
-    Public ReadOnly Property Pending As Integer
-        Get
-            Return answers.Count
-        End Get
-    End Property
-
     Private Sub Tick(sender As Object, e As EventArgs)
-        Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f))
-        If dialog Is Nothing Then Exit Sub
-        handled.Add(dialog)
-        AddHandler dialog.VisibleChanged, AddressOf Hidden
-        Dim field As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim text As String = If(field Is Nothing, dialog.Text, CStr(field.GetValue(dialog)))
+        Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        If top IsNot Nothing AndAlso top Is lastTop Then
+            ticksOnTop += 1
+            If ticksOnTop > 30 Then
+                Unanswered.Add(top.Text)
+                top.Close()
+            End If
+            Exit Sub
+        End If
+        lastTop = top
+        ticksOnTop = 0
+        If top Is Nothing Then Exit Sub
+        RemoveHandler top.VisibleChanged, AddressOf Hidden
+        AddHandler top.VisibleChanged, AddressOf Hidden
+        Dim field As FieldInfo = top.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim text As String = If(field Is Nothing, top.Text, CStr(field.GetValue(top)))
         Messages.Add(text)
         If answers.Count > 0 Then
-            answers.Dequeue()(dialog)
+            answers.Dequeue()(top)
         Else
             Unanswered.Add(text)
-            dialog.Close()
+            top.Close()
         End If
     End Sub
 
+    ''' <summary>
+    ''' A dialog shown again (such as the file dialog, which keeps its window) is answered again.
+    ''' </summary>
     Private Sub Hidden(sender As Object, e As EventArgs)
-        Dim dialog As Form = CType(sender, Form)
-        If Not dialog.Visible Then
-            handled.Remove(dialog)
-            RemoveHandler dialog.VisibleChanged, AddressOf Hidden
-        End If
+        If sender Is lastTop AndAlso Not lastTop.Visible Then lastTop = Nothing
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -149,7 +162,7 @@ Public Module TestKit
     End Sub
 
     Public Function RepoPath(ParamArray parts As String()) As String
-        Dim root As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(TestKit).Assembly.Location), "..", "..", "..", ".."))
+        Dim root As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(New Uri(GetType(TestKit).Assembly.CodeBase).LocalPath), "..", "..", "..", ".."))
         Return Path.Combine({root}.Concat(parts).ToArray())
     End Function
 
