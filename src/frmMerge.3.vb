@@ -75,7 +75,8 @@ Partial Public Class frmMerge
             e.DrawDefault = True ' default draw only the first column
 
             ' Even rows get Cornsilk and odd rows the window colour; rows marked with
-            ' InvalidDocumentBackColor keep that colour.
+            ' InvalidDocumentBackColor keep that colour. A colour is set only when it differs,
+            ' since setting it repaints the row.
             If e.ItemIndex Mod 2 = 0 Then
 
                 If Not e.Item.BackColor = InvalidDocumentBackColor AndAlso Not e.Item.BackColor = Color.Cornsilk Then

@@ -167,6 +167,11 @@ Public Class MergeTests
             f.btnMergePDF.PerformClick()
             Assert.Empty(dialogs.Unanswered)
             Assert.Equal("Bundle.pdf", f.txtMergeFileName.Text)
+            f.Status()
+            Assert.True(f.btnOpenPDF.Enabled)
+            f.btnOpenPDF.PerformClick()
+            Run(f, "ActiveListView_DoubleClick", Nothing, EventArgs.Empty)
+            Assert.Equal("Opening ""02 Beta.pdf"" ...", f.slMerge.Text)
             f.Close()
         End Using
 
