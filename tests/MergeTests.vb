@@ -148,6 +148,16 @@ Public Class MergeTests
             f.txtMergePath.Text = docs
             Assert.False(f.lblInvalidPath.Visible)
             Assert.True(f.btnMergePDF.Enabled)
+
+            Dim output As String = TestFolder("out")
+            dialogs.Answer("file:" & MakePdf(output & "/Earlier.pdf", 1, 300))
+            f.btnSelectPDF.PerformClick()
+            Assert.Equal({output, "Earlier.pdf"}, {f.txtMergePath.Text, f.txtMergeFileName.Text})
+            Assert.True(f.btnOpenPDF.Enabled)
+            dialogs.Answer("OK")
+            f.btnSelectFolder.PerformClick()
+            Assert.Equal(output, f.txtMergePath.Text)
+            Assert.Empty(dialogs.Unanswered)
             f.Close()
         End Using
     End Sub
