@@ -105,6 +105,7 @@ Partial Public Class frmMerge
             If MsgBox("Continue and remove selected files from the list?", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Question, My.Application.Info.ProductName) = MsgBoxResult.Yes Then
                 CanSave = True
                 DeleteFiles()
+                AutoNumberIndex()
             End If
         Catch ex As Exception
             'Do nothing
@@ -181,7 +182,7 @@ Partial Public Class frmMerge
 
                 Dim fileNames As List(Of String)
                 ' Only files directly in the chosen folder are read; subfolders are not searched.
-                fileNames = My.Computer.FileSystem.GetFiles(slFolder).ToList
+                fileNames = My.Computer.FileSystem.GetFiles(slFolder).OrderBy(Function(f) f, StringComparer.OrdinalIgnoreCase).ToList
                 ' Unlicensed use keeps only .pdf files, so .msg conversion is never reached.
                 If Not IsLicensed Then
                     fileNames.RemoveAll(Function(f) Not Path.GetExtension(f).ToLower.Equals(".pdf"))
@@ -270,7 +271,7 @@ Partial Public Class frmMerge
 
                 ActiveListView.EndUpdate()
                 ActiveListView.Refresh()
-                If ActiveListView.SelectedItems.Count = 0 Then
+                If ActiveListView.SelectedItems.Count = 0 AndAlso ActiveListView.Items.Count > 0 Then
                     ActiveListView.Items.Item(0).Selected = True
                 End If
 

@@ -50,12 +50,17 @@ Public Class MergeTests
     <Fact>
     Public Sub LoadFolderTakesThePdfsOfTheFolder()
         File.WriteAllText(docs & "/notes.txt", "not a document")
-        SetAppSetting("DefaultImportFolder", docs)
+        MakePdf(docs & "/Delta.pdf", 1, 800)
+        SetAppSetting("DefaultImportFolder", TestFolder("empty"))
         Using dialogs As New Dialogs()
             Dim f As frmMerge = OpenMain()
             dialogs.Answer("OK")
             f.btnUploadFolders.PerformClick()
-            Assert.Equal({"Alpha", "Beta", "Gamma"}, Rows(f).Select(Function(x) x(1)).OrderBy(Function(x) x))
+            Assert.Equal("0 file(s) were imported.", f.slMerge.Text)
+            SetAppSetting("DefaultImportFolder", docs)
+            dialogs.Answer("OK")
+            f.btnUploadFolders.PerformClick()
+            Assert.Equal({"Alpha", "Beta", "Delta", "Gamma"}, Rows(f).Select(Function(x) x(1)))
             Assert.Empty(dialogs.Unanswered)
             f.Close()
         End Using
@@ -83,13 +88,53 @@ Public Class MergeTests
             dialogs.Answer("Yes")
             f.btnRemove.PerformClick()
             Assert.Equal({"Gamma", "Beta"}, Rows(f).Select(Function(x) x(1)))
+            Assert.Equal({"1", "2"}, Rows(f).Select(Function(x) x(0)))
+            Assert.Equal({"1", "2"}, Rows(f).Select(Function(x) x(4)))
             Assert.Equal("Total Pages: 4", f.lblTotalPages.Text)
 
+            f.ActiveListView.Items(1).Selected = True
             Run(f, "ProcessCmdKey", New Message(), Keys.F3)
             Assert.Empty(f.ActiveListView.Items)
             Assert.Equal("Total Documents: 0", f.lblTotalDocs.Text)
+            Assert.Equal({"", "False"}, {f.txtIndexText.Text, CStr(f.txtIndexText.Enabled)})
             f.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub DropMovesTheDraggedItemToTheMarkAndTheMergeFollows()
+        Dim output As String = TestFolder("out")
+        Using dialogs As New Dialogs()
+            Dim f As frmMerge = LoadThree(dialogs)
+            Dim files As New DragEventArgs(New DataObject(DataFormats.FileDrop, {gamma}), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)
+            Run(f, "ActiveListView_DragEnter", f.ActiveListView, files)
+            Assert.Equal(DragDropEffects.None, files.Effect)
+
+            f.ActiveListView.SelectedItems.Clear()
+            f.ActiveListView.Items(0).Selected = True
+            Dim over As Rectangle = f.ActiveListView.GetItemRect(2)
+            Cursor.Position = f.ActiveListView.PointToScreen(New Point(over.X + 5, over.Y + over.Height \ 2))
+            Dim drag As New DragEventArgs(New DataObject(f.ActiveListView.Items(0)), 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.Move, DragDropEffects.None)
+            For Each handler As String In {"ActiveListView_DragEnter", "ListView1_DragOver", "ActiveListView_DragDrop"}
+                Run(f, handler, f.ActiveListView, drag)
+            Next
+            Assert.Equal(DragDropEffects.Move, drag.Effect)
+            Do While f.tmrRefresh.Enabled
+                Application.DoEvents()
+            Loop
+            Dim r As List(Of String()) = Rows(f)
+            Assert.Equal({"Beta", "Gamma", "Alpha"}, r.Select(Function(x) x(1)))
+            Assert.Equal({"1", "2", "3"}, r.Select(Function(x) x(0)))
+            Assert.Equal({"1", "4", "5"}, r.Select(Function(x) x(4)))
+            Assert.True(f.ActiveListView.Items(2).Selected)
+
+            f.txtMergePath.Text = output
+            f.txtMergeFileName.Text = "Dragged.pdf"
+            dialogs.Answer("Yes")
+            f.btnMergePDF.PerformClick()
+            f.Close()
+        End Using
+        Assert.Equal({601, 602, 603, 701, 501, 502}, ReadPdf(output & "/Dragged.pdf").Pages.Cast(Of PdfPage).Select(Function(p) CInt(p.Width.Point)))
     End Sub
 
     <Fact>
