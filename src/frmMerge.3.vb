@@ -815,8 +815,13 @@ Partial Public Class frmMerge
             ' The bookmark flag is the inverse of the "no bookmarks" checkbox.
             If MergeAndBookMarkPdfFiles(FilePath, bookmarks, Not chkNoBookmarks.Checked, Me) Then
 
-                ' The merged PDF opens in the shell's default viewer.
-                Process.Start(FilePath)
+                ' The merged PDF opens in the shell's default viewer; where none can start, the
+                ' steps below still run.
+                Try
+                    Process.Start(FilePath)
+                Catch ex As Exception
+                    Console.WriteLine(ex.Message)
+                End Try
 
                 Application.DoEvents()
 

@@ -18,3 +18,5 @@ python3 -m http.server "$port" --bind 127.0.0.1 --directory "$here/online" > /de
 server=$!
 trap 'kill $server 2> /dev/null' EXIT
 mono "$root/src/bin/Debug/net48/myListView.exe"
+# Reset App starts the program again; the online folder is served while that one runs too.
+while pgrep -f "$root/src/bin/Debug/net48/myListView.exe" > /dev/null; do sleep 1; done

@@ -174,12 +174,21 @@ Public Class DialogTests
             dialogs.Answer("Yes")
             Run(f, "btnTest_Click", Nothing, EventArgs.Empty)
             Assert.False(f.Visible)
-            Assert.True(CBool(GetAppSetting("Reset", False)))
-
-            dialogs.Answer(Sub(main) Dialogs.Press(main, "Close"))
-            modMerge.Main()
             Assert.Empty(dialogs.Unanswered)
         End Using
+
+        ' The closed window has started the program again, and its Sub Main resets the settings.
+        Dim restarted As Diagnostics.Process = Nothing
+        Dim waited As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        Try
+            Do While waited.Elapsed.TotalSeconds < 60 AndAlso (restarted Is Nothing OrElse CBool(GetAppSetting("Reset", False)))
+                restarted = Diagnostics.Process.GetProcesses().FirstOrDefault(Function(p) File.Exists("/proc/" & p.Id & "/cmdline") AndAlso File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(GetType(frmMerge).Assembly.Location))
+                Threading.Thread.Sleep(100)
+            Loop
+        Finally
+            If restarted IsNot Nothing Then restarted.Kill()
+        End Try
+        Assert.NotNull(restarted)
         Assert.False(CBool(GetAppSetting("Reset", False)))
         Assert.Equal("", GetAppSetting("OutputPath", ""))
     End Sub

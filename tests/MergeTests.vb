@@ -222,7 +222,7 @@ Public Class MergeTests
             f.btnMergePDF.PerformClick()
             Assert.Empty(dialogs.Unanswered)
             Assert.Equal("Bundle.pdf", f.txtMergeFileName.Text)
-            f.Status()
+            Assert.Equal("Bundle.pdf", GetAppSetting("MergeFileName", ""))
             Assert.True(f.btnOpenPDF.Enabled)
             f.btnOpenPDF.PerformClick()
             Run(f, "ActiveListView_DoubleClick", Nothing, EventArgs.Empty)

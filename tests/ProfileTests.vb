@@ -104,17 +104,22 @@ Public Class ProfileTests
     <Fact>
     Public Sub CloseAsksAboutUnsavedChanges()
         Using dialogs As New Dialogs()
-            Dim f As frmMerge = SaveHearing(dialogs)
-            f.ActiveListView.SelectedItems.Clear()
-            f.ActiveListView.Items(0).Selected = True
-            f.btnMoveDown.PerformClick()
+            ' The main window as Sub Main shows it (modal), with an unsaved profile change; No
+            ' keeps it open, from Close and from Esc alike.
+            dialogs.Answer(Sub(main)
+                               IsLicensed = True
+                               CType(main, frmMerge).LoadApplicationDefaults()
+                               CType(main, frmMerge).cboProfiles.Text = "Hearing"
+                               Dialogs.Press(main, "Close")
+                           End Sub)
             dialogs.Answer("No")
-            f.btnClose.PerformClick()
-            Assert.Contains("unsaved changes to the profile ""Hearing""", dialogs.Messages.Last)
-            Assert.True(f.Visible)
+            dialogs.Answer(Sub(main) main.BeginInvoke(New MethodInvoker(Sub() Run(main, "ProcessDialogKey", Keys.Escape))))
+            dialogs.Answer("No")
+            dialogs.Answer(Sub(main) Dialogs.Press(main, "Close"))
             dialogs.Answer("Yes")
-            f.btnClose.PerformClick()
-            Assert.False(f.Visible)
+            modMerge.Main()
+            Assert.Equal(3, dialogs.Messages.Where(Function(m) m.Contains("unsaved changes to the profile ""Hearing""")).Count)
+            Assert.Empty(dialogs.Unanswered)
         End Using
     End Sub
 
