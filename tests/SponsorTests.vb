@@ -115,13 +115,15 @@ Public Class SponsorTests
             Run(f, "picSlideRight_Click", Nothing, EventArgs.Empty)
             ' Mono cannot hand an address to the system: each handler reaches Process.Start and the
             ' failure is swallowed. The addresses are those of the sponsor on show.
-            For Each handler As String In {"llAdvertiserName_Click", "picWhatsApp_Click", "picYouTube_Click", "picInstagram_Click", "lblMotto_Click", "btnFeatures_Click", "llAdvertiseHere_Click"}
+            For Each handler As String In {"llAdvertiserName_Click", "picWhatsApp_Click", "picYouTube_Click", "picInstagram_Click", "picFacebookRenmeVia_Click", "llLocationRenmeVia_Click", "lblMotto_Click", "btnFeatures_Click", "llAdvertiseHere_Click"}
                 Run(f, handler, Nothing, EventArgs.Empty)
             Next
             Run(f, "llAdvertiserEmail_LinkClicked", Nothing, New LinkLabelLinkClickedEventArgs(Nothing))
             Dim shown As Advertiser = CType(Field(f, "losAdvertisers"), List(Of Advertiser))(CInt(Field(f, "AdvertIndex")))
             Assert.Equal("https://northwind.example/", shown.Website)
             Assert.Equal("https://chat.example/15550100", shown.WhatsApp)
+            Assert.Equal("https://facebook.example/northwind", shown.Facebook)
+            Assert.Equal("https://maps.example/?q=12+Example+Street,+Sampletown", shown.AddressMap)
             Assert.Equal("https://northwind.example/print", f.lblMotto.Tag)
             Using web As New Net.WebClient()
                 Assert.Contains("<h2>Features</h2>", web.DownloadString(MyPDFBookmarksOnlineURL & "Settings/Features.html"))
@@ -182,11 +184,20 @@ Public Class SponsorTests
 
     <Fact>
     Public Sub ExpiredAndShownAlertsAreNotChosen()
-        Using online As New OnlineFolder()
-            File.WriteAllText(online.Folder & "/Settings/Alerts.xml", File.ReadAllText(online.Folder & "/Settings/Alerts.xml").Replace("31 December 2050", "31 December 2020"))
+        Using online As New OnlineFolder(), dialogs As New Dialogs()
+            Dim alerts As String = File.ReadAllText(online.Folder & "/Settings/Alerts.xml")
+            File.WriteAllText(online.Folder & "/Settings/Alerts.xml", alerts.Replace("31 December 2050", "31 December 2020"))
             Dim f As frmMerge = OpenMain()
             Assert.Null(Field(f, "cAlert"))
             f.Close()
+
+            ' A newer alert after it: the older one does not come back once the newer was shown.
+            File.WriteAllText(online.Folder & "/Settings/Alerts.xml", alerts.Replace("</ArrayOfAlert>", "<Alert><ID>2027-01</ID><Expires>31 December 2050</Expires></Alert></ArrayOfAlert>"))
+            SetAppSetting("LastAlertID", "2027-01")
+            f = OpenMain()
+            Assert.Null(Field(f, "cAlert"))
+            f.Close()
+            Assert.Empty(dialogs.Messages)
         End Using
     End Sub
 
