@@ -28,13 +28,13 @@ Class FileCopy
     ''' marshalled layout. Reordering them changes what the shell reads.
     ''' </summary>
     Private Structure SHFILEOPSTRUCT
-        Dim hwnd As Integer
+        Dim hwnd As IntPtr
         Dim wFunc As Integer
         Dim pFrom As String
         Dim pTo As String
         Dim fFlags As Short
         Dim fAnyOperationsAborted As Boolean
-        Dim hNameMappings As Integer
+        Dim hNameMappings As IntPtr
         Dim lpszProgressTitle As String
     End Structure
     Private Declare Function SHFileOperation Lib "shell32.dll" Alias "SHFileOperationA" (ByRef lpFileOp As SHFILEOPSTRUCT) As Integer

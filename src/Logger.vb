@@ -10,10 +10,10 @@ Public Class Logger
         Dim path As String = String.Format(MyAppDataFolder & "\Logs\{0}.log", My.Application.Info.ProductName)
         Dim dir As New System.IO.DirectoryInfo(MyAppDataFolder)
 
-        If IO.File.Exists(path) Then
-            Try
-                ' Serializes appends from several threads so their lines do not interleave.
-                SyncLock objLock
+        ' Serializes creating and appending from several threads so their lines do not interleave.
+        SyncLock objLock
+            If IO.File.Exists(path) Then
+                Try
                     Dim oFileStream As New IO.FileStream(path, IO.FileMode.Append, IO.FileAccess.Write)
                     Dim oStreamWriter As New IO.StreamWriter(oFileStream)
                     ' Nothing or an empty string writes a blank line with no timestamp.
@@ -24,39 +24,39 @@ Public Class Logger
                     End If
                     oStreamWriter.Close()
                     oFileStream.Close()
-                End SyncLock
 
-            Catch ex1 As IO.DirectoryNotFoundException
-                LogInfo(ex1)
-            Catch ex2 As IO.FileNotFoundException
-                LogInfo(ex2)
-            Catch ex As Exception
-                LogInfo(ex)
-            End Try
+                Catch ex1 As IO.DirectoryNotFoundException
+                    Console.WriteLine(ex1.Message)
+                Catch ex2 As IO.FileNotFoundException
+                    Console.WriteLine(ex2.Message)
+                Catch ex As Exception
+                    Console.WriteLine(ex.Message)
+                End Try
 
-        Else
-            Try
-                CreateFolder(IO.Path.GetDirectoryName(path))
-                Dim strm As IO.FileStream = IO.File.Create(path)
-                Dim oStreamWriter As New IO.StreamWriter(strm)
+            Else
+                Try
+                    CreateFolder(IO.Path.GetDirectoryName(path))
+                    Dim strm As IO.FileStream = IO.File.Create(path)
+                    Dim oStreamWriter As New IO.StreamWriter(strm)
 
-                If String.IsNullOrEmpty(info) Then
-                    oStreamWriter.WriteLine("")
-                Else
-                    oStreamWriter.WriteLine(Date.Now & " " & info.ToString())
-                End If
+                    If String.IsNullOrEmpty(info) Then
+                        oStreamWriter.WriteLine("")
+                    Else
+                        oStreamWriter.WriteLine(Date.Now & " " & info.ToString())
+                    End If
 
-                oStreamWriter.Close()
-                strm.Close()
+                    oStreamWriter.Close()
+                    strm.Close()
 
-            Catch ex2 As IO.FileNotFoundException
-                LogInfo(ex2)
-            Catch ex1 As IO.DirectoryNotFoundException
-                LogInfo(ex1)
-            Catch ex As Exception
-                LogInfo(ex)
-            End Try
-        End If
+                Catch ex2 As IO.FileNotFoundException
+                    Console.WriteLine(ex2.Message)
+                Catch ex1 As IO.DirectoryNotFoundException
+                    Console.WriteLine(ex1.Message)
+                Catch ex As Exception
+                    Console.WriteLine(ex.Message)
+                End Try
+            End If
+        End SyncLock
     End Sub
     Public Shared Sub LogInfo(ex As Exception)
         Try

@@ -168,10 +168,7 @@ Public Class Zipper
   End Function
   Public Sub Compress()
     RaiseEvent StatusChanged("Gathering required information")
-    ' These settings are reset on every call, so any values set beforehand do not apply to
-    ' Compress.
-    _overwrite = Overwrite.Always
-    _includeRootDir = True
+    ' OverwriteTarget and IncludeRootDir keep the values set beforehand.
     _compression = CompressionLevel
     _cancel = False
 
@@ -339,7 +336,7 @@ Public Class Zipper
       Dim PreviousProgress As Short = 0
 
       'open archive for reading
-      Using fs As IO.FileStream = New IO.FileStream(_source, IO.FileMode.Open)
+      Using fs As IO.FileStream = New IO.FileStream(_source, IO.FileMode.Open, IO.FileAccess.Read)
         Using targetArchive As New System.IO.Compression.ZipArchive(fs, ZipArchiveMode.Read)
           ' The trailing backslash stops a sibling folder that shares the same prefix from
           ' matching.
@@ -391,6 +388,8 @@ Public Class Zipper
       End Using
 
     Catch ex As Exception
+      ' Decompress reports the failure instead of Complete.
+      Throw
     End Try
 
   End Sub
@@ -402,7 +401,7 @@ Public Class Zipper
   Private Function GetEntriesLengthFromArchive() As Long
     Dim Length As Long
     Try
-      Using fs As IO.FileStream = New IO.FileStream(_source, IO.FileMode.Open)
+      Using fs As IO.FileStream = New IO.FileStream(_source, IO.FileMode.Open, IO.FileAccess.Read)
         Using targetArchive As New System.IO.Compression.ZipArchive(fs, ZipArchiveMode.Read)
           For Each entry As ZipArchiveEntry In targetArchive.Entries
             Length += entry.Length

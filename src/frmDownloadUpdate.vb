@@ -1,8 +1,8 @@
 Public Class frmDownloadUpdate
     Public myDownloadURL As String = "https://updates.example/wp-content/uploads/PDF-Bookmarks/PDF-Bookmarks-Setup.exe"
     Public myFile As String = Environ$("Temp") & "\" & myDownloadURL.Substring(myDownloadURL.LastIndexOf("/"))
-    'Create New WebClient Instance
-    Private WithEvents myWebClient As New System.Net.WebClient()
+    'The WebClient, created at Load and disposed when the download ends
+    Private WithEvents myWebClient As System.Net.WebClient
 
     Private Sub frmDownloadUpdate_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Try
@@ -28,13 +28,14 @@ Public Class frmDownloadUpdate
     End Sub
 
     Private Sub myWebClient_DownloadFileCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles myWebClient.DownloadFileCompleted
-        'Check if the Process was completed (or maybe canceled?)
-        If pbDownload.Value = pbDownload.Maximum Then
+        'Check if the Process was completed (or canceled, or failed)
+        If e.Error Is Nothing AndAlso Not e.Cancelled Then
             Me.DialogResult = Windows.Forms.DialogResult.Yes
         Else
             System.IO.File.Delete(myFile)
             Me.DialogResult = Windows.Forms.DialogResult.Abort
         End If
+        myWebClient.Dispose()
         Me.Close()
     End Sub
 

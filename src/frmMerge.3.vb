@@ -294,6 +294,8 @@ Partial Public Class frmMerge
             End If
 
         Catch ex As Exception
+            ' An item already added but left incomplete is taken out again.
+            If LoadDocumentIntoList IsNot Nothing Then LoadDocumentIntoList.Remove()
             LoadDocumentIntoList = Nothing
         End Try
 
@@ -467,7 +469,7 @@ Partial Public Class frmMerge
                 If Not cProfile Is Nothing Then
 
                     ' The profile is marked changed only when the folder really differs.
-                    If Not cProfile.DefaultImportFolder.Equals(newDefFolder) Then
+                    If Not newDefFolder.Equals(cProfile.DefaultImportFolder) Then
                         CanSave = True
                     End If
 
@@ -845,7 +847,7 @@ Partial Public Class frmMerge
             ActivateBrowser()
 
         Catch ex As Exception
-            Console.WriteLine(ex.Message)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, My.Application.Info.ProductName)
         End Try
 
         slMerge.Text = ""

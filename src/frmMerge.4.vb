@@ -174,7 +174,7 @@ Partial Public Class frmMerge
                 If Not cProfile Is Nothing Then
                     ' The profile is marked changed only when the chosen folder differs from its
                     ' saved one.
-                    If Not cProfile.DefaultImportFolder.Equals(slFolder) Then
+                    If Not slFolder.Equals(cProfile.DefaultImportFolder) Then
                         CanSave = True
                     End If
                     cProfile.DefaultImportFolder = slFolder

@@ -109,6 +109,8 @@ Partial Public Class frmMerge
                         Dim url As String = sAdvertisersFolderURL & "Images/" & sImage
                         Dim MyAdvertisersImagesFolder As String = MyAdvertisersFolder & "\Images\" & sImage
 
+                        ' The slide shown before, released once the new one is in its place.
+                        Dim previousImage As Image = pnlMottoImage.BackgroundImage
                         Try
                             Try
                                 If Not IsInsideFolder(MyAdvertisersFolder & "\Images\", MyAdvertisersImagesFolder) Then
@@ -121,10 +123,9 @@ Partial Public Class frmMerge
 
                                     ' Do not download image if last time tried and it did not exist (no PC slow down required)
                                     If sDownload Is Nothing Then
-                                        Dim wc As New WebClient
-                                        wc.DownloadFile(url, MyAdvertisersImagesFolder)
-                                        wc.Dispose()
-                                        wc = Nothing
+                                        Using wc As New WebClient
+                                            wc.DownloadFile(url, MyAdvertisersImagesFolder)
+                                        End Using
 
                                         pnlMottoImage.BackgroundImage = LoadImageFile(MyAdvertisersImagesFolder)
                                     Else
@@ -138,6 +139,7 @@ Partial Public Class frmMerge
                                 ErrorControls.Add(MyAdvertisersImagesFolder)
                                 pnlMottoImage.BackgroundImage = My.Resources.Unavailable
                             End Try
+                            If previousImage IsNot Nothing AndAlso previousImage IsNot pnlMottoImage.BackgroundImage Then previousImage.Dispose()
 
                             pnlMottoImage.Visible = True
                             lblMotto.Visible = False
@@ -474,7 +476,9 @@ Partial Public Class frmMerge
             Dim g As Graphics = e.Graphics
             Dim grp As GroupBox = sender
             g.Clear(grp.BackColor)
-            g.DrawString(grp.Text, grp.Font, New SolidBrush(grp.ForeColor), New PointF(7, 0))
+            Using textBrush As New SolidBrush(grp.ForeColor)
+                g.DrawString(grp.Text, grp.Font, textBrush, New PointF(7, 0))
+            End Using
         Catch
 
         End Try

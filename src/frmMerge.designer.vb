@@ -138,6 +138,7 @@ Partial Class frmMerge
         '
         'ssMerge
         '
+        Me.ssMerge.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.slMerge, Me.slCode})
         Me.ssMerge.Location = New System.Drawing.Point(0, 661)
         Me.ssMerge.Name = "ssMerge"
         Me.ssMerge.Size = New System.Drawing.Size(938, 22)

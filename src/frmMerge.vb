@@ -6,7 +6,7 @@ Partial Public Class frmMerge
     ''' Declare binds to the user32 export by name when first called; the handle it returns belongs
     ''' to whichever desktop window has focus, which may be another application's.
     ''' </summary>
-    Private Declare Function GetForegroundWindow Lib "user32" () As Long
+    Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
     Private components As System.ComponentModel.IContainer
     Friend WithEvents wbInfo As WebBrowser
     Friend WithEvents chkShowAlerts As CheckBox

@@ -48,12 +48,12 @@ Module modAspose
                     doc = Nothing
                     doc = New Aspose.Words.Document(tmpWordFile)
                 End Try
-                ' The load format picks the non-PDF save options. Docx stays OOXML; doc, rtf and
-                ' the image-rebuilt document get DocSaveOptions.
+                ' The load format picks the non-PDF save options. Docx, or any input saved as .docx,
+                ' gets OOXML; doc, rtf and the image-rebuilt document otherwise get DocSaveOptions.
                 Dim format As Aspose.Words.LoadFormat = doc.OriginalLoadFormat
 
                 If Not outputFormat.Equals("pdf") Then
-                    If format = Aspose.Words.LoadFormat.Docx Then
+                    If format = Aspose.Words.LoadFormat.Docx Or outputFormat.Equals("docx") Then
                         saveOptions = New Aspose.Words.Saving.OoxmlSaveOptions()
                     Else
                         saveOptions = New Aspose.Words.Saving.DocSaveOptions()
@@ -138,14 +138,13 @@ Module modAspose
                         End If
 
                     Else
-                        ' If no sheet matches, nothing is written. Errors in this branch are
-                        ' caught locally, so they never reach errOutput and the function still
-                        ' returns True.
-                        Console.WriteLine()
+                        ' If no sheet matches, nothing is written, and that is reported as an
+                        ' error. Errors in this branch reach errOutput and give False.
+                        Throw New Exception("No sheet named """ & SheetName & """ was found.")
                     End If
 
                 Catch ex As Exception
-                    Console.WriteLine()
+                    Throw
                 End Try
 
             ElseIf contentType.ToLower.StartsWith("image") Then
@@ -221,6 +220,7 @@ OutlookEmail:
         For i As Integer = 0 To losPdfs.Count - 1
             Dim srcDoc = New Aspose.Pdf.Document(losPdfs.Item(i))
             dstDoc.Pages.Add(srcDoc.Pages)
+            srcDoc.Dispose()
         Next
         dstDoc.Save(basePdfFileName)
     End Sub
@@ -551,7 +551,7 @@ OutlookEmail:
             textStamp.TextState.Font = Aspose.Pdf.Text.FontRepository.FindFont("Arial")
             textStamp.TextState.FontSize = 28
             textStamp.TextState.FontStyle = Aspose.Pdf.Text.FontStyles.Bold
-            textStamp.TextState.FontStyle = Aspose.Pdf.Text.FontStyles.Italic
+            textStamp.TextState.FontStyle = textStamp.TextState.FontStyle Or Aspose.Pdf.Text.FontStyles.Italic
             textStamp.TextState.ForegroundColor = Aspose.Pdf.Color.FromRgb(System.Drawing.Color.Red)
             textStamp.Opacity = 0.5
             textStamp.YIndent = 50
@@ -682,6 +682,7 @@ OutlookEmail:
                     strComment = textAnnotation.Contents
                 End If
             End If
+            pdfDoc.Dispose()
             pdfDoc = Nothing
         Catch ex As Exception
             Console.WriteLine()
@@ -1016,10 +1017,10 @@ OutlookEmail:
 
     Public Sub OpenPdfAsPreview(sSourceFile As String)
 
+        Dim pdfFacade As New Aspose.Pdf.Facades.PdfContentEditor
         Try
             ' This assumes at least one form is open.
             Application.OpenForms.Item(0).Cursor = Cursors.WaitCursor
-            Dim pdfFacade As New Aspose.Pdf.Facades.PdfContentEditor
             pdfFacade.BindPdf(sSourceFile)
             ' Previous preview stamps (id 777) are removed first so repeated previews do not
             ' stack.
@@ -1032,7 +1033,7 @@ OutlookEmail:
             textStamp.TextState.Font = Aspose.Pdf.Text.FontRepository.FindFont("Arial")
             textStamp.TextState.FontSize = 48
             textStamp.TextState.FontStyle = Aspose.Pdf.Text.FontStyles.Bold
-            textStamp.TextState.FontStyle = Aspose.Pdf.Text.FontStyles.Italic
+            textStamp.TextState.FontStyle = textStamp.TextState.FontStyle Or Aspose.Pdf.Text.FontStyles.Italic
             textStamp.setStampId(777)
 
             textStamp.Opacity = 0.5
@@ -1054,8 +1055,9 @@ OutlookEmail:
             Process.Start(PreviewFile)
             Application.OpenForms.Item(0).Cursor = Cursors.Default
         Catch ex As Exception
-
+            If Application.OpenForms.Count > 0 Then Application.OpenForms.Item(0).Cursor = Cursors.Default
         End Try
+        pdfFacade.Close()
 
     End Sub
     Public Function RemovePageNoStamps(sSourceFile As String) As Boolean
@@ -1071,6 +1073,7 @@ OutlookEmail:
                 pdfFacade.DeleteStampByIds(999)
                 pdfFacade.Save(sSourceFile)
             End If
+            pdfFacade.Close()
             RemovePageNoStamps = True
         Catch ex As Exception
 
@@ -1088,6 +1091,7 @@ OutlookEmail:
                 pdfFacade.DeleteStampByIds(999, 997)
                 pdfFacade.Save(sSourceFile)
             End If
+            pdfFacade.Close()
             RemoveMergeStamps = True
         Catch ex As Exception
 
@@ -1215,6 +1219,7 @@ OutlookEmail:
                     RemoveAnnexureStamps = True
                 End If
             End If
+            pdfFacade.Close()
 
         Catch ex As Exception
             Console.WriteLine()

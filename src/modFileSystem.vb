@@ -73,8 +73,9 @@ Module modFileSystem
 
             CaseFilesXml = StringExtensions.SerializeToXML(losCaseFiles)
             StringExtensions.SaveTextToFile(CaseFilesXml, MyDataPruneXmlFile)
+            Return True
         Catch ex As Exception
-
+            Return False
         End Try
 
     End Function
@@ -169,10 +170,10 @@ Module modFileSystem
                 Dim streamReader As New StreamReader(path)
                 Dim loadvalue As String
                 loadvalue = streamReader.ReadToEnd()
-                losLSWFiles = StringExtensions.DeSerializeFromXML(loadvalue, GetType(System.Collections.Generic.List(Of String())))
-                If losLSWFiles Is Nothing Then losLSWFiles = New List(Of String())
                 streamReader.Close()
                 streamReader.Dispose()
+                losLSWFiles = StringExtensions.DeSerializeFromXML(loadvalue, GetType(System.Collections.Generic.List(Of String())))
+                If losLSWFiles Is Nothing Then losLSWFiles = New List(Of String())
             Else
                 SaveLSWFiles()
             End If
@@ -190,6 +191,8 @@ Module modFileSystem
             Do While File.Exists(sAttachment)
                 suffix = "(" & i & ")"
                 sFile = modFileSystem.GetValidFileName(sAttachment, 210, suffix)
+                ' The same path back means no shorter name could be made, so there is none to try.
+                If sFile.Equals(sAttachment) Then Exit Do
                 If Not File.Exists(sFile) Then
                     Returnfilename = sFile
                     Exit Do
@@ -236,7 +239,7 @@ Module modFileSystem
         Catch ex As Exception
 
         End Try
-        bReturn = SaveLSWFiles()
+        bReturn = SaveLSWFiles() And bReturn
         Return bReturn
     End Function
     Function WordWrap(Text As String, Optional MaxLineLen As Integer = 70)
@@ -259,7 +262,7 @@ Module modFileSystem
                             Dim sUser = regSubKey.GetValue("UserName")
                             Dim sUserFolder = regSubKey.GetValue("UserFolder")
                             Dim sEmail = regSubKey.GetValue("UserEmail")
-                            losOneDriveFolders.Add({sValue, "UserName", sEmail, sUserFolder})
+                            losOneDriveFolders.Add({sValue, sUser, sEmail, sUserFolder})
                         End If
                     Next
                 End If
@@ -275,7 +278,7 @@ Module modFileSystem
             Dim folderName As String = ""
             Dim fileName As String = ""
             Dim arParts As String()
-            arParts = Split(filePath, ".")
+            arParts = Split(filePath.Substring(filePath.LastIndexOf("\") + 1), ".")
             If arParts.Length > 1 Then
                 ext = "." & arParts(arParts.Length - 1)
             End If
@@ -343,8 +346,7 @@ Module modFileSystem
                 shortPath = ""
             Else
                 Dim sb As New StringBuilder(255)
-                GetShortPathName(filespec, sb, sb.Capacity)
-                shortPath = sb.ToString()
+                If GetShortPathName(filespec, sb, sb.Capacity) > 0 Then shortPath = sb.ToString()
             End If
         Catch ex As Exception
         End Try
@@ -381,12 +383,12 @@ Module modFileSystem
                     Dim streamReader As New StreamReader(xmlDocumentsPath)
                     Dim loadvalue As String
                     loadvalue = streamReader.ReadToEnd()
+                    streamReader.Close()
+                    streamReader.Dispose()
                     Dim losDocuments As List(Of String()) = StringExtensions.DeSerializeFromXML(loadvalue, GetType(System.Collections.Generic.List(Of String())))
                     If losDocuments Is Nothing Then
                         losDocuments = New List(Of String())
                     End If
-                    streamReader.Close()
-                    streamReader.Dispose()
                     losImportFiles = losDocuments
                 End If
             End If

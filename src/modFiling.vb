@@ -15,9 +15,10 @@ Module modFiling
     Public Function DownloadCourtsSettings() As String
         Dim myFilePath As String = Nothing
         Try
-            Dim myClient As New WebClient()
             Dim myLocalSettings As String = MyAppDataFolder & "\Courts.xml"
-            myClient.DownloadFile(New Uri(myCourtsURL), myLocalSettings)
+            Using myClient As New WebClient()
+                myClient.DownloadFile(New Uri(myCourtsURL), myLocalSettings)
+            End Using
             myFilePath = myLocalSettings
         Catch ex As Exception
             myFilePath = Nothing
@@ -36,12 +37,12 @@ Module modFiling
             If File.Exists(myLocalSettings) Then
                 Dim myReader As New StreamReader(myLocalSettings)
                 Dim myXML As String = myReader.ReadToEnd
+                myReader.Close()
+                myReader.Dispose()
                 mySettings = myXML.DeSerializeFromXML(GetType(List(Of String())))
                 ' A file that deserializes to Nothing still yields an empty list, so callers never
                 ' get Nothing.
                 If mySettings Is Nothing Then mySettings = New List(Of String())
-                myReader.Close()
-                myReader.Dispose()
             End If
         Catch ex As Exception
             ' Read or parse errors also give an empty list instead of raising.

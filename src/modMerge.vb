@@ -86,8 +86,8 @@ Module modMerge
             Dim lockedbmp As LockBitmap = New LockBitmap(bmp)
             lockedbmp.LockBits()
 
-            For y As Integer = 0 To lockedbmp.Height - 2
-                For x As Integer = 0 To lockedbmp.Width - 2
+            For y As Integer = 0 To lockedbmp.Height - 1
+                For x As Integer = 0 To lockedbmp.Width - 1
                     Dim pxlcolor As Color = lockedbmp.GetPixel(x, y)
                     If pxlcolor = oldColor Then lockedbmp.SetPixel(x, y, newColor)
                 Next

@@ -102,6 +102,8 @@ Module modPDF
                 Application.DoEvents()
                 For Each f In inputdocs1
                     FileDelete(f, Nothing)
+                    ' The empty .tmp file that GetTempPdfFilename reserved the name with.
+                    FileDelete(f.Substring(0, f.Length - 4), Nothing)
                 Next
             Catch ex As Exception
                 result = False
@@ -111,13 +113,14 @@ Module modPDF
             GC.WaitForPendingFinalizers()
 
 
+            Dim inputstream As IO.FileStream = Nothing
             Try
                 ' Bookmarks are written into the destination file in place. Existing bookmarks are
                 ' removed first, leaving exactly one per input document.
                 If AddBookmarks = True Then
                     frm.slMerge.Text = "Adding Bookmarks ..."
                     Dim pdfBookmarkEditor1 = New PdfBookmarkEditor()
-                    Dim inputstream As New IO.FileStream(basePdfFileName, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+                    inputstream = New IO.FileStream(basePdfFileName, IO.FileMode.Open, IO.FileAccess.ReadWrite)
                     pdfBookmarkEditor1.BindPdf(inputstream)
                     pdfBookmarkEditor1.DeleteBookmarks()
                     For Each bmk As Aspose.Pdf.Facades.Bookmark In AsposeBookmarks
@@ -138,16 +141,18 @@ Module modPDF
                     GC.WaitForPendingFinalizers()
                 End If
             Catch ex As Exception
+                If inputstream IsNot Nothing Then inputstream.Close()
                 result = False
             End Try
 
+            Dim input As IO.FileStream = Nothing
             Try
                 ' Runs only when bookmarks were added, and a failure here leaves result unchanged.
                 If AddBookmarks = True Then
                     Dim CEditor As New Aspose.Pdf.Facades.PdfContentEditor()
 
                     'the source file
-                    Dim input As New IO.FileStream(basePdfFileName, FileMode.Open, IO.FileAccess.ReadWrite)
+                    input = New IO.FileStream(basePdfFileName, FileMode.Open, IO.FileAccess.ReadWrite)
 
                     ' bind the source file to PDFContentEditor object
                     CEditor.BindPdf(input)
@@ -168,7 +173,7 @@ Module modPDF
                     input = Nothing
                 End If
             Catch ex As Exception
-
+                If input IsNot Nothing Then input.Close()
             End Try
 
         Catch ex As Exception

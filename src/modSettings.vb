@@ -11,7 +11,7 @@ Module modSettings
     ''' only the root Main and an empty Tabs/CaseDescription entry.
     ''' </summary>
     Public Function CreateDefaultXmlFile(Optional NewFile As Boolean = False) As Boolean
-        Dim X As Boolean = True
+        Dim X As Boolean = False
 
         Try
             Dim XmlC As New XmlClass
@@ -81,6 +81,7 @@ Module modSettings
             ' decodes them.
             XmlC.WriteString("Globals", Name, WebUtility.HtmlEncode(Value))
             XmlC = Nothing
+            X = True
         Catch ex As Exception
 
         End Try

@@ -166,5 +166,12 @@ Public Class ProDocumentTests
             Assert.False(File.Exists(output & "/Stopped.pdf"))
             f.Close()
         End Using
+
+        ' A spreadsheet that cannot be read is a failed conversion too.
+        Dim book As String = docs & "/Book.xlsx"
+        File.WriteAllText(book, "not a workbook")
+        Dim errOutput As String = Nothing
+        Assert.False(AsposeDocConversion("", book, output & "/Book.pdf", "Sheet1", errOutput))
+        Assert.NotEmpty(errOutput)
     End Sub
 End Class

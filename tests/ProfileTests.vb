@@ -154,4 +154,30 @@ Public Class ProfileTests
             f.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ProfileWithoutAnImportFolderStillTakesFilesAndFolders()
+        Dim more As String = TestFolder("more")
+        Dim delta As String = MakePdf(more & "/Delta.pdf", 1, 800)
+        Using dialogs As New Dialogs()
+            Dim f As frmMerge = SaveHearing(dialogs)
+            ' A profile kept before profiles had an import folder.
+            Dim saved As String = MyProfilesFolder & "\Hearing.xml"
+            File.WriteAllText(saved, File.ReadAllText(saved).Replace("<DefaultImportFolder>" & docs & "</DefaultImportFolder>", ""))
+            Run(f, "ProcessCmdKey", New Message(), Keys.F3)
+            f.cboProfiles.SelectedItem = "Hearing"
+            dialogs.Answer("file:" & delta)
+            f.btnUploadFiles.PerformClick()
+            Assert.Equal(4, f.ActiveListView.Items.Count)
+
+            Run(f, "ProcessCmdKey", New Message(), Keys.F3)
+            f.cboProfiles.SelectedItem = "Hearing"
+            SetAppSetting("DefaultImportFolder", more)
+            dialogs.Answer("OK")
+            f.btnUploadFolders.PerformClick()
+            Assert.Equal(4, f.ActiveListView.Items.Count)
+            Assert.Empty(dialogs.Unanswered)
+            f.Close()
+        End Using
+    End Sub
 End Class

@@ -116,7 +116,7 @@ Namespace Crypt
 
             Dim msEncrypt As New MemoryStream
             Dim csStream As New CryptoStream(msEncrypt, AES.CreateEncryptor, CryptoStreamMode.Write)
-            csStream.Write(Encoding.Default.GetBytes(data), 0, data.Length)
+            csStream.Write(Encoding.Default.GetBytes(data), 0, Encoding.Default.GetByteCount(data))
             csStream.Close()
             msEncrypt.Close()
 
