@@ -117,11 +117,11 @@ Module modSettings
             If File.Exists(FilePath) Then
                 Dim oFile As StreamReader = New StreamReader(FilePath)
                 Dim data As String = oFile.ReadToEnd()
+                oFile.Close()
+                oFile.Dispose()
                 Dim actionSettings As List(Of String()) = CType(StringExtensions.DeSerializeFromXML(data, GetType(List(Of String()))), List(Of String()))
 
                 If (actionSettings Is Nothing) Then xSets = New List(Of String())() Else xSets = actionSettings
-                oFile.Close()
-                oFile.Dispose()
             ElseIf createDefault = True Then
                 ' Writes the still-empty list so later loads find a file.
                 SavListOfStringToXML(xmlFileName, xSets)
