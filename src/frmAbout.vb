@@ -32,7 +32,7 @@ Public Class frmAbout
         End Try
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llTerms.LinkClicked
+    Private Sub llTerms_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llTerms.LinkClicked
         Try
             Dim navlink As String = "https://vendor.example/popi-act-compliance/"
             System.Diagnostics.Process.Start(navlink)

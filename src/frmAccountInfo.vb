@@ -109,7 +109,7 @@ Public Class frmAccountInfo
         End Try
     End Sub
 
-    Private Sub lblLicenseData_LinkClicked(sender As Object, e As EventArgs) Handles lblLicenseData.Click
+    Private Sub lblLicenseData_Click(sender As Object, e As EventArgs) Handles lblLicenseData.Click
         Try
             If IsLicensed Then
                 Clipboard.SetText(lblLicenseData.Text)
@@ -120,7 +120,7 @@ Public Class frmAccountInfo
         End Try
     End Sub
 
-    Private Sub lblLicenseData_LinkClicked_1(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblLicenseData.LinkClicked
+    Private Sub lblLicenseData_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblLicenseData.LinkClicked
         Try
             If IsLicensed Then
                 Clipboard.SetText(lblLicenseData.Text)

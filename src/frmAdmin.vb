@@ -128,7 +128,7 @@ Public Class frmAdmin
         End Try
     End Sub
 
-    Private Sub txtLicenseCode_Enter(sender As Object, e As EventArgs) Handles txtLicenseCode.MouseDown
+    Private Sub txtLicenseCode_MouseDown(sender As Object, e As EventArgs) Handles txtLicenseCode.MouseDown
         Try
 
         Catch ex As Exception

@@ -13,14 +13,14 @@ Public Class frmDownloadUpdate
         End Try
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmDownloadUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         myWebClient = New Net.WebClient
         pbDownload.Value = 0
 
         myWebClient.DownloadFileAsync(New Uri(myDownloadURL), myFile)
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         myWebClient.CancelAsync()
         Application.DoEvents()
         Me.DialogResult = Windows.Forms.DialogResult.Cancel

@@ -6,7 +6,7 @@ Imports AlphaFS = Alphaleonis.Win32
 Partial Public Class frmMerge
     Inherits System.Windows.Forms.Form
 
-    Private Sub ListView1_DragOver(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles ActiveListView.DragOver
+    Private Sub ActiveListView_DragOver(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles ActiveListView.DragOver
 
         Try
             ' A drop that carries files (the "FileDrop" format) gets no effect, so files dragged
@@ -66,11 +66,11 @@ Partial Public Class frmMerge
 
     End Sub
 
-    Private Sub ListView1_DrawColumnHeader(sender As Object, e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs) Handles ActiveListView.DrawColumnHeader
+    Private Sub ActiveListView_DrawColumnHeader(sender As Object, e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs) Handles ActiveListView.DrawColumnHeader
         e.DrawDefault = True
     End Sub
 
-    Private Sub ListView1_DrawItem(sender As Object, e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ActiveListView.DrawItem
+    Private Sub ActiveListView_DrawItem(sender As Object, e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ActiveListView.DrawItem
         Try
             e.DrawDefault = True ' default draw only the first column
 
@@ -124,7 +124,7 @@ Partial Public Class frmMerge
 
     End Sub
 
-    Private Sub ListView1_DrawSubItem(sender As Object, e As System.Windows.Forms.DrawListViewSubItemEventArgs) Handles ActiveListView.DrawSubItem
+    Private Sub ActiveListView_DrawSubItem(sender As Object, e As System.Windows.Forms.DrawListViewSubItemEventArgs) Handles ActiveListView.DrawSubItem
         e.DrawDefault = True
     End Sub
 

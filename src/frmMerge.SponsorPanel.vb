@@ -273,7 +273,7 @@ Partial Public Class frmMerge
 
     End Sub
 
-    Private Sub llFacebookRenmeVia2_MouseEnter(sender As Object, e As EventArgs) Handles llLocationRenmeVia.MouseEnter, lblMotto.MouseEnter, picYouTube.MouseEnter, picInstagram.MouseEnter, llAdvertiserLogoWebsite.MouseEnter, picFacebookRenmeVia.MouseEnter, llAdvertiserName.MouseEnter
+    Private Sub AdvertLink_MouseEnter(sender As Object, e As EventArgs) Handles llLocationRenmeVia.MouseEnter, lblMotto.MouseEnter, picYouTube.MouseEnter, picInstagram.MouseEnter, llAdvertiserLogoWebsite.MouseEnter, picFacebookRenmeVia.MouseEnter, llAdvertiserName.MouseEnter
         Try
             Dim sName As String = CType(sender, Control).Name
             Dim c As Control = CType(sender, Control)
@@ -299,7 +299,7 @@ Partial Public Class frmMerge
         End Try
     End Sub
 
-    Private Sub llFacebookRenmeVia2_MouseLeave(sender As Object, e As EventArgs) Handles llLocationRenmeVia.MouseLeave, lblMotto.MouseLeave, picYouTube.MouseLeave, picInstagram.MouseLeave, llAdvertiserLogoWebsite.MouseLeave, picFacebookRenmeVia.MouseLeave, llAdvertiserName.MouseLeave
+    Private Sub AdvertLink_MouseLeave(sender As Object, e As EventArgs) Handles llLocationRenmeVia.MouseLeave, lblMotto.MouseLeave, picYouTube.MouseLeave, picInstagram.MouseLeave, llAdvertiserLogoWebsite.MouseLeave, picFacebookRenmeVia.MouseLeave, llAdvertiserName.MouseLeave
         Try
             Dim sName As String = CType(sender, Control).Name
             Dim c As Control = CType(sender, Control)
@@ -426,7 +426,7 @@ Partial Public Class frmMerge
         bCancel = True
     End Sub
 
-    Private Sub webBrowser_Navingating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs)
+    Private Sub webBrowser_Navigating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs)
         If bCancel Then
             e.Cancel = True
             bCancel = False

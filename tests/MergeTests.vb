@@ -116,7 +116,7 @@ Public Class MergeTests
             Dim over As Rectangle = f.ActiveListView.GetItemRect(2)
             Cursor.Position = f.ActiveListView.PointToScreen(New Point(over.X + 5, over.Y + over.Height \ 2))
             Dim drag As New DragEventArgs(New DataObject(f.ActiveListView.Items(0)), 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.Move, DragDropEffects.None)
-            For Each handler As String In {"ActiveListView_DragEnter", "ListView1_DragOver", "ActiveListView_DragDrop"}
+            For Each handler As String In {"ActiveListView_DragEnter", "ActiveListView_DragOver", "ActiveListView_DragDrop"}
                 Run(f, handler, f.ActiveListView, drag)
             Next
             Assert.Equal(DragDropEffects.Move, drag.Effect)

@@ -260,6 +260,6 @@ Public Class SponsorTests
     ''' </summary>
     Private Shared Sub Follow(f As frmMerge, link As String)
         Run(f, "LinkClick", Nothing, EventArgs.Empty)
-        Run(f, "webBrowser_Navingating", f.wbInfo, New WebBrowserNavigatingEventArgs(New Uri("file:///opt/help/" & link), ""))
+        Run(f, "webBrowser_Navigating", f.wbInfo, New WebBrowserNavigatingEventArgs(New Uri("file:///opt/help/" & link), ""))
     End Sub
 End Class
