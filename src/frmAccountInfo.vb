@@ -236,16 +236,16 @@ Public Class frmAccountInfo
             Dim msg As String = Nothing
             Dim bIsUpdated As Boolean = True
             If UpdateAvailable(msg, bIsUpdated, True) Then
-                Dim guid As String = Nothing
+                Dim setupFile As String = Nothing
                 bIsUpdated = True
-                ' The second call must return a path in guid; it is launched only if the file
-                ' exists.
-                If Not UpdateAvailable(guid, bIsUpdated, False) Then
+                ' The second call must return a path in setupFile; it is launched only if the
+                ' file exists.
+                If Not UpdateAvailable(setupFile, bIsUpdated, False) Then
                     Console.WriteLine()
                 Else
-                    If File.Exists(guid) Then
+                    If File.Exists(setupFile) Then
                         ' End stops the process at once, so no form closing events or Catch run.
-                        System.Diagnostics.Process.Start(guid)
+                        System.Diagnostics.Process.Start(setupFile)
                         ' Terminate the current application.
                         End
                     Else

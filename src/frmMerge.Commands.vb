@@ -56,7 +56,7 @@ Partial Public Class frmMerge
     End Sub
 
     Private Sub btnMoveDown_Click(sender As Object, e As EventArgs) Handles btnMoveDown.Click
-        Dim isb As List(Of Int32)
+        Dim indexes As List(Of Int32)
 
         Try
             CanSave = True
@@ -65,12 +65,12 @@ Partial Public Class frmMerge
             ' Indexes are handled from the bottom up so that each move leaves the positions of the
             ' items still waiting untouched. With items 2 and 3 selected, 3 moves to 4 first, then
             ' 2 moves to 3. In top-down order, moving 2 would push the old item 3 back to 2.
-            isb = ActiveListView.SelectedItems.Cast(Of ListViewItem).Select(Function(item) item.Index).OrderByDescending(Function(i) i).ToList
+            indexes = ActiveListView.SelectedItems.Cast(Of ListViewItem).Select(Function(item) item.Index).OrderByDescending(Function(i) i).ToList
             ActiveListView.BeginUpdate()
-            For Each index In isb
-                Dim itema As ListViewItem = ActiveListView.Items(index)
-                ActiveListView.Items.Remove(itema)
-                Dim ii = ActiveListView.Items.Insert(index + 1, itema)
+            For Each index In indexes
+                Dim item As ListViewItem = ActiveListView.Items(index)
+                ActiveListView.Items.Remove(item)
+                ActiveListView.Items.Insert(index + 1, item)
             Next
             ActiveListView.EndUpdate()
             'Refresh the index here
@@ -79,7 +79,7 @@ Partial Public Class frmMerge
 
             ActiveListView.BeginUpdate()
             ActiveListView.SelectedItems.Clear()
-            For Each i In isb
+            For Each i In indexes
                 ActiveListView.Items(i + 1).Selected = True
             Next
 
@@ -139,7 +139,7 @@ Partial Public Class frmMerge
     End Sub
 
     Private Sub btnUploadFolders_Click(sender As Object, e As EventArgs) Handles btnUploadFolders.Click
-        Dim slFolder As String
+        Dim selectedFolder As String
         Dim FilesNotLoaded As String = ""
 
         Dim TotalFailed As Integer = 0
@@ -168,21 +168,21 @@ Partial Public Class frmMerge
 
             BrowseForFolder.Description = BrowseForFolder.SelectedPath
             If BrowseForFolder.ShowDialog = DialogResult.OK Then
-                slFolder = BrowseForFolder.SelectedPath
+                selectedFolder = BrowseForFolder.SelectedPath
 
-                SetAppSetting("DefaultImportFolder", slFolder)
+                SetAppSetting("DefaultImportFolder", selectedFolder)
                 If Not cProfile Is Nothing Then
                     ' The profile is marked changed only when the chosen folder differs from its
                     ' saved one.
-                    If Not slFolder.Equals(cProfile.DefaultImportFolder) Then
+                    If Not selectedFolder.Equals(cProfile.DefaultImportFolder) Then
                         CanSave = True
                     End If
-                    cProfile.DefaultImportFolder = slFolder
+                    cProfile.DefaultImportFolder = selectedFolder
                 End If
 
                 Dim fileNames As List(Of String)
                 ' Only files directly in the chosen folder are read; subfolders are not searched.
-                fileNames = My.Computer.FileSystem.GetFiles(slFolder).OrderBy(Function(f) f, StringComparer.OrdinalIgnoreCase).ToList
+                fileNames = My.Computer.FileSystem.GetFiles(selectedFolder).OrderBy(Function(f) f, StringComparer.OrdinalIgnoreCase).ToList
                 ' Unlicensed use keeps only .pdf files, so .msg conversion is never reached.
                 If Not IsLicensed Then
                     fileNames.RemoveAll(Function(f) Not Path.GetExtension(f).ToLower.Equals(".pdf"))
@@ -240,18 +240,18 @@ Partial Public Class frmMerge
                         Dim FileLoadRow As Integer = 0
                         Dim lstCount As Integer = ActiveListView.Items.Count
                         lstCount += 1
-                        Dim FileLoadSecured As Boolean = True
+                        Dim addFile As Boolean = True
                         ' Duplicates are found by comparing full paths without regard to case, so
                         ' a file already in the list is skipped silently and not counted as
                         ' failed.
                         If ActiveListView.Items.Count > 0 Then
-                            For Each large As ListViewItem In ActiveListView.Items
-                                If large.Tag.ToString.ToLower.Equals(nextFile.ToLower) Then
-                                    FileLoadSecured = False
+                            For Each itm As ListViewItem In ActiveListView.Items
+                                If itm.Tag.ToString.ToLower.Equals(nextFile.ToLower) Then
+                                    addFile = False
                                 End If
                             Next
                         End If
-                        If FileLoadSecured Then
+                        If addFile Then
                             Dim nextFileName As String = Path.GetFileNameWithoutExtension(nextFile)
                             Dim newItem As ListViewItem = LoadDocumentIntoList(nextFile)
                             If newItem Is Nothing Then

@@ -19,5 +19,5 @@ Partial Public Class frmMerge
     Private dragIndex As Integer
     Public ActiveProfile As String
     Dim _inactiveTimeRetriever As cIdleTimeStool
-    Private placemantControl As Label
+    Private placementControl As Label
 End Class

@@ -989,8 +989,8 @@ OutlookEmail:
             pdfDocument.Info.Add("User Domain", userdomain)
             pdfDocument.Info.Add("Computer Name", compname)
 
-            Dim blout As Aspose.Pdf.Permissions = Aspose.Pdf.Permissions.PrintDocument
-            pdfDocument.Encrypt("", "", blout, Aspose.Pdf.CryptoAlgorithm.AESx128, False)
+            Dim permissions As Aspose.Pdf.Permissions = Aspose.Pdf.Permissions.PrintDocument
+            pdfDocument.Encrypt("", "", permissions, Aspose.Pdf.CryptoAlgorithm.AESx128, False)
 
             pdfDocument.Save(outFile)
             Process.Start(outFile)

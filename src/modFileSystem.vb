@@ -233,8 +233,8 @@ Module modFileSystem
         Dim bReturn As Boolean = False
         Try
             Dim path = MyAppDataFolder & "\Tooltips.xml"
-            Dim toolstipsXml = StringExtensions.SerializeToXML(losTooltips)
-            StringExtensions.SaveTextToFile(toolstipsXml, path)
+            Dim tooltipsXml = StringExtensions.SerializeToXML(losTooltips)
+            StringExtensions.SaveTextToFile(tooltipsXml, path)
             bReturn = True
         Catch ex As Exception
 

@@ -30,10 +30,10 @@ Module modPDF
                 If ext.Equals(".pdf") = False Then
                     Dim inputfile As String = doc(0)
                     Dim PDFfile As String = MyTempFolder & "\" & Path.GetFileNameWithoutExtension(inputfile) & ".pdf"
-                    Dim contextType As String = GetContentType(ext)
+                    Dim contentType As String = GetContentType(ext)
                     Dim parameters As String = ""
                     frm.slMerge.Text = "Converting """ & System.IO.Path.GetFileName(inputfile) & """ to PDF ..."
-                    If AsposeDocConversion(contextType, inputfile, PDFfile, parameters, Nothing, False) = True Then
+                    If AsposeDocConversion(contentType, inputfile, PDFfile, parameters, Nothing, False) = True Then
                         doc(0) = PDFfile
                     Else
                         MsgBox("There was a problem converting """ & System.IO.Path.GetFileName(inputfile) & """ to PDF!", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)
@@ -94,10 +94,10 @@ Module modPDF
 
             result = True
 
-            Dim FCopy As New FileCopy
-            FCopy.CopyFiles(TempPdfFileToSave, basePdfFileName, True, True, False, True, False)
+            Dim copier As New FileCopy
+            copier.CopyFiles(TempPdfFileToSave, basePdfFileName, True, True, False, True, False)
 
-            FCopy = Nothing
+            copier = Nothing
             Try
                 Application.DoEvents()
                 For Each f In inputdocs1
@@ -225,9 +225,9 @@ Module modPDF
                         End If
                         Dim ext As String = System.IO.Path.GetExtension(inputfile).ToLower
                         If ext.Equals(".pdf") = False Then
-                            Dim contextType As String = GetContentType(ext)
+                            Dim contentType As String = GetContentType(ext)
                             Dim parameters As String = ""
-                            If AsposeDocConversion(contextType, inputfile, PDFfile, parameters, Nothing, False) = True Then
+                            If AsposeDocConversion(contentType, inputfile, PDFfile, parameters, Nothing, False) = True Then
                                 inputfile = PDFfile
                             Else
                                 MsgBox("There was a problem converting """ & System.IO.Path.GetFileName(inputfile) & """ to PDF!", MsgBoxStyle.Exclamation, My.Application.Info.ProductName)

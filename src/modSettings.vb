@@ -124,7 +124,7 @@ Module modSettings
                 If (actionSettings Is Nothing) Then xSets = New List(Of String())() Else xSets = actionSettings
             ElseIf createDefault = True Then
                 ' Writes the still-empty list so later loads find a file.
-                SavListOfStringToXML(xmlFileName, xSets)
+                SaveListOfStringToXML(xmlFileName, xSets)
             End If
         Catch excep As Exception
             Console.WriteLine()
@@ -137,7 +137,7 @@ Module modSettings
     ''' Returns True only when serializing and saving both succeed; errors are swallowed and give
     ''' False.
     ''' </summary>
-    Public Function SavListOfStringToXML(xmlFileName As String, losTheListOfString As List(Of String())) As Boolean
+    Public Function SaveListOfStringToXML(xmlFileName As String, losTheListOfString As List(Of String())) As Boolean
         Dim X As Boolean = False
         Try
             Dim FilePath As String = $"{MySettingsFolder}\{xmlFileName}"
