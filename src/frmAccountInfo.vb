@@ -274,10 +274,7 @@ Public Class frmAccountInfo
 
     Private Sub btnAbout_Click(sender As Object, e As EventArgs) Handles btnAbout.Click
         Try
-            Dim frmAboutBox As frmAbout = New frmAbout()
             My.Forms.frmAbout.ShowDialog()
-            frmAboutBox.Dispose()
-            frmAboutBox = Nothing
         Catch ex As Exception
 
         End Try

@@ -49,8 +49,6 @@ Public Class frmAdmin
             'Continue if the user confirmed
             If result = MsgBoxResult.Yes Then
 
-                Dim myForm As frmMerge = CType(Application.OpenForms(0), frmMerge) 'Call this method to retrieve a form from the OpenForms collections.
-
                 'set the flag that the app needs to be reset
                 ResetApplication = True
 

@@ -41,11 +41,8 @@ Public Class frmDownloadUpdate
 
     Public Sub myWebClient_DownloadProgressChanged(sender As Object, e As System.Net.DownloadProgressChangedEventArgs) Handles myWebClient.DownloadProgressChanged
         Try
-            Dim rr As String
-            rr = CStr(e.BytesReceived / e.TotalBytesToReceive * 100)
-            Dim decimals As Decimal = CDec(rr)
             '** Progress bar 1 * (Percentage of file downloaded)
-            pbDownload.Value = Convert.ToInt32(decimals)
+            pbDownload.Value = Convert.ToInt32(e.BytesReceived / e.TotalBytesToReceive * 100)
             Dim DownloadedBytes As Decimal
             Dim TotalBytesToDownload As Decimal
 

@@ -194,12 +194,7 @@ Partial Public Class frmMerge
                 Application.DoEvents()
 
                 ActiveListView.BeginUpdate()
-                Dim total As Integer = BrowseForFiles.FileNames.Count
-                Dim counter As Integer = 0
-
-                Dim FileLoadSuccessful As Boolean = False
                 For Each nextFile In fileNames
-                    counter += 1
                     Dim nextExt As String = Path.GetExtension(nextFile).ToLower
                     If IsLicensed Then
                         If nextExt.Equals(".msg") Then
@@ -234,12 +229,9 @@ Partial Public Class frmMerge
                     ' A .msg file is never loaded directly; only its converted PDF can reach the
                     ' list.
                     If (losValidExtensions.Contains(nextExt) And (Not nextExt.Equals(".msg"))) Then
-                        slMerge.Text = "Importing " + Chr(&H22) + Path.GetFileName(nextFile) + Chr(&H22) + " ..."
+                        slMerge.Text = "Importing " + ControlChars.Quote + Path.GetFileName(nextFile) + ControlChars.Quote + " ..."
                         Application.DoEvents()
 
-                        Dim FileLoadRow As Integer = 0
-                        Dim lstCount As Integer = ActiveListView.Items.Count
-                        lstCount += 1
                         Dim addFile As Boolean = True
                         ' Duplicates are found by comparing full paths without regard to case, so
                         ' a file already in the list is skipped silently and not counted as
@@ -252,7 +244,6 @@ Partial Public Class frmMerge
                             Next
                         End If
                         If addFile Then
-                            Dim nextFileName As String = Path.GetFileNameWithoutExtension(nextFile)
                             Dim newItem As ListViewItem = LoadDocumentIntoList(nextFile)
                             If newItem Is Nothing Then
                                 TotalFailed += 1
@@ -332,7 +323,6 @@ Partial Public Class frmMerge
             End If
             Try
                 'Scale images so they will not exceed the page area.
-                Dim isDimensionScaled As Boolean = True
                 Dim pageWidth As Double = db.PageSetup.PageWidth
 
                 ' Find all shapes in the child nodes of the document.
@@ -352,14 +342,12 @@ Partial Public Class frmMerge
 
                             Dim distanceLeft As Integer = shape.DistanceLeft
                             Dim width As Double = shape.Width
-                            Dim height As Double = shape.Height
 
                             ' Only inline images wider than the full page are resized, down to the
                             ' width left after margins, paragraph indent and left wrap distance.
                             ' On A4 (595.3pt) with 10pt margins and no indent, the new width is
                             ' 575.3pt. Height follows because the aspect ratio is locked.
                             Dim newWidth As Double = pageWidth - (marginLeft + marginRight + shapeLeftIndent + distanceLeft)
-                            Dim widthRatio As Double = newWidth / width
 
                             shape.Width = newWidth
                         End If
@@ -379,7 +367,6 @@ Partial Public Class frmMerge
         Catch ex As Exception
             'do nothing
         End Try
-        ConvertOutlookMsgToPDF = ConvertOutlookMsgToPDF
     End Function
 
 
@@ -425,7 +412,7 @@ Partial Public Class frmMerge
             ActiveListView.BeginUpdate()
 
             For Each entry In ActiveListView.SelectedItems
-                entry.SubItems(1).Text = entry.SubItems(1).Text.ToString.ToUpper
+                entry.SubItems(1).Text = entry.SubItems(1).Text.ToUpper
             Next
 
             ActiveListView.EndUpdate()

@@ -479,13 +479,7 @@ Partial Public Class frmMerge
 
                 ActiveListView.BeginUpdate()
 
-                Dim totfiles = BrowseForFiles.FileNames.Count, n As Integer = 0
-
-                Dim foundSkippedFiles As Boolean = False
-
                 For Each FileName In BrowseForFiles.FileNames
-
-                    n = n + 1
 
                     Dim extension As String = Path.GetExtension(FileName).ToLower
 
@@ -555,12 +549,6 @@ Partial Public Class frmMerge
 
                             slMerge.Text = "Importing """ & Path.GetFileName(FileName) & """ ..."
                             Application.DoEvents()
-
-                            Dim firstpage As Integer = 0
-                            Dim lastindex As Integer = ActiveListView.Items.Count
-                            lastindex = lastindex + 1
-
-                            Dim BMName As String = Path.GetFileNameWithoutExtension(FileName)
 
                             Dim doc As ListViewItem = LoadDocumentIntoList(FileName)
 

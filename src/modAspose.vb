@@ -74,7 +74,6 @@ Module modAspose
 
                 End Try
 
-                saveOptions.SaveFormat = saveOptions.SaveFormat
                 ' The output format comes from saveOptions, not from the extension of
                 ' outputFileName.
                 Dim saveResults As Aspose.Words.Saving.SaveOutputParameters = doc.Save(outputFileName, saveOptions)

@@ -7,7 +7,7 @@ Friend Class SplitPageBreakCorrector
     ''' EndsWith, the Char form for TrimEnd.
     ''' </summary>
     Private Const PageBreakStr As String = vbFormFeed
-    Private Const PageBreak As Char = ChrW(12)
+    Private Const PageBreak As Char = ControlChars.FormFeed
 
     Public Shared Sub ProcessSection(section As Section)
         If section.ChildNodes.Count = 0 Then Return
