@@ -317,10 +317,10 @@ Partial Public Class frmMerge
 
             If chkRemoveNumPrefix.Checked Then
                 If fname.Contains(" ") Then
-                    Dim Split1() As String = Split(fname, " ")
-                    If IsNumeric(Split1(0).Trim) Then
-                        Split1(0) = ""
-                        fname = (Join(Split1, " ")).Trim
+                    Dim words() As String = Split(fname, " ")
+                    If IsNumeric(words(0).Trim) Then
+                        words(0) = ""
+                        fname = (Join(words, " ")).Trim
                     End If
                 End If
             End If

@@ -314,20 +314,20 @@ OutlookEmail:
             ' if that file reopens with at least one page.
             Dim tempFile As String = Path.GetDirectoryName(pdfFile) & "\" & Path.GetFileNameWithoutExtension(pdfFile) & ".$$$"
 
-            Dim annoDocument As New Aspose.Pdf.Document(pdfFile)
+            Dim pdfDocument As New Aspose.Pdf.Document(pdfFile)
             If PageNo = 0 Then
-                For Each page As Aspose.Pdf.Page In annoDocument.Pages
+                For Each page As Aspose.Pdf.Page In pdfDocument.Pages
                     page.Rotate = Rotate
                 Next
             Else
-                Dim pdfPage As Aspose.Pdf.Page = annoDocument.Pages(PageNo)
+                Dim pdfPage As Aspose.Pdf.Page = pdfDocument.Pages(PageNo)
                 pdfPage.Rotate = Rotate
             End If
 
 
-            annoDocument.Save(tempFile)
-            annoDocument.Dispose()
-            annoDocument = Nothing
+            pdfDocument.Save(tempFile)
+            pdfDocument.Dispose()
+            pdfDocument = Nothing
 
             If PdfValidated(tempFile) Then
                 File.Delete(pdfFile)
@@ -963,14 +963,14 @@ OutlookEmail:
             pdfDocument.Info.Title = My.Application.Info.ProductName & " Log File"
             pdfDocument.Info.Author = My.Application.Info.ProductName
 
-            Dim ValueA As String = ""
-            If String.IsNullOrEmpty(ValueA) Then
-                ValueA = "Unlicensed"
+            Dim licenseKey As String = ""
+            If String.IsNullOrEmpty(licenseKey) Then
+                licenseKey = "Unlicensed"
             End If
 
-            Dim userA As String = Environ("UserName")
-            If String.IsNullOrEmpty(userA) Then
-                userA = "Unknown"
+            Dim userName As String = Environ("UserName")
+            If String.IsNullOrEmpty(userName) Then
+                userName = "Unknown"
             End If
 
             Dim userdomain As String = Environ("UserDomain")
@@ -983,8 +983,8 @@ OutlookEmail:
                 compname = "Unknown"
             End If
 
-            pdfDocument.Info.Add("License Key", ValueA)
-            pdfDocument.Info.Add("User Name", userA)
+            pdfDocument.Info.Add("License Key", licenseKey)
+            pdfDocument.Info.Add("User Name", userName)
             pdfDocument.Info.Add("User Domain", userdomain)
             pdfDocument.Info.Add("Computer Name", compname)
 

@@ -183,12 +183,12 @@ Module modMerge
     Public Function IsOutlookInstalled() As Boolean
         Dim result As Boolean = False
         Try
-            Dim StrComputerType As Type
+            Dim outlookType As Type
 
-            Dim StrOutlook As String = "Outlook.Application"
-            StrComputerType = Type.GetTypeFromProgID(StrOutlook)
+            Dim outlookProgId As String = "Outlook.Application"
+            outlookType = Type.GetTypeFromProgID(outlookProgId)
 
-            If StrComputerType IsNot Nothing Then
+            If outlookType IsNot Nothing Then
                 result = True
             End If
 

@@ -15,7 +15,7 @@ Module modPDF
         Dim result As Boolean = False
         Try
 
-            Dim inputdocs1 As List(Of String) = New List(Of String)
+            Dim tempFiles As List(Of String) = New List(Of String)
 
             Dim TempPdfFileToSave As String = Nothing
             Dim doc1 As New Aspose.Pdf.Document()
@@ -69,7 +69,7 @@ Module modPDF
                 ' reopened from disk, and the page counter restarts.
                 If countPages >= 3000 Or index1 >= inputDocs.Count - 1 Then
                     TempPdfFileToSave = GetTempPdfFilename()
-                    inputdocs1.Add(TempPdfFileToSave)
+                    tempFiles.Add(TempPdfFileToSave)
                     doc1.Save(TempPdfFileToSave)
                     doc1.Dispose()
                     doc1 = Nothing
@@ -86,7 +86,7 @@ Module modPDF
             ' Only this last temp file is copied to the destination. All temp files, including
             ' intermediate flushes, are then deleted.
             TempPdfFileToSave = GetTempPdfFilename()
-            inputdocs1.Add(TempPdfFileToSave)
+            tempFiles.Add(TempPdfFileToSave)
 
             doc1.Save(TempPdfFileToSave)
             doc1.Dispose()
@@ -100,7 +100,7 @@ Module modPDF
             copier = Nothing
             Try
                 Application.DoEvents()
-                For Each f In inputdocs1
+                For Each f In tempFiles
                     FileDelete(f, Nothing)
                     ' The empty .tmp file that GetTempPdfFilename reserved the name with.
                     FileDelete(f.Substring(0, f.Length - 4), Nothing)
@@ -186,11 +186,11 @@ Module modPDF
         Dim result As String = Nothing
         Try
 
-            Dim FILE_NAME As String = Microsoft.VisualBasic.FileIO.FileSystem.GetTempFileName()
+            Dim tempFileName As String = Microsoft.VisualBasic.FileIO.FileSystem.GetTempFileName()
 
             ' GetTempFileName creates the file, and ".pdf" is appended to its full name, for
             ' example tmp1A2B.tmp becomes tmp1A2B.tmp.pdf. Returns Nothing on failure.
-            result = (FILE_NAME.TrimEnd("."c)) & ".pdf"
+            result = (tempFileName.TrimEnd("."c)) & ".pdf"
 
         Catch ex As Exception
 
@@ -210,17 +210,17 @@ Module modPDF
             Try
                 Dim inputfile As String = ThisListViewItem.Tag
                 result = inputfile
-                Dim oLocalrotate As String = ThisListViewItem.SubItems(5).Text
-                If Not String.IsNullOrEmpty(oLocalrotate) Then
-                    If oLocalrotate.Equals("0°") = False Then
+                Dim rotationText As String = ThisListViewItem.SubItems(5).Text
+                If Not String.IsNullOrEmpty(rotationText) Then
+                    If rotationText.Equals("0°") = False Then
                         Dim NumberOfPages As Integer = CInt(ThisListViewItem.SubItems(3).Text)
                         Dim PDFfile As String = MyTempFolder & "\" & Path.GetFileNameWithoutExtension(inputfile) & ".pdf"
                         ' Any rotation text other than "0°" that contains neither 180 nor 270 is
                         ' treated as 90.
                         Dim rotationtoapply As Rotation = Aspose.Pdf.Rotation.on90
-                        If oLocalrotate.Contains("180") Then
+                        If rotationText.Contains("180") Then
                             rotationtoapply = Aspose.Pdf.Rotation.on180
-                        ElseIf oLocalrotate.Contains("270") Then
+                        ElseIf rotationText.Contains("270") Then
                             rotationtoapply = Aspose.Pdf.Rotation.on270
                         End If
                         Dim ext As String = System.IO.Path.GetExtension(inputfile).ToLower
