@@ -104,9 +104,8 @@ Partial Public Class frmMerge
 
                     If s.ToLower.StartsWith("image:") Then
 
-                        Dim sAdvertisersFolderURL As String = MyAdvertisersFolderURL
                         Dim sImage As String = s.Substring(6).Trim
-                        Dim url As String = sAdvertisersFolderURL & "Images/" & sImage
+                        Dim url As String = MyAdvertisersFolderURL & "Images/" & sImage
                         Dim MyAdvertisersImagesFolder As String = MyAdvertisersFolder & "\Images\" & sImage
 
                         ' The slide shown before, released once the new one is in its place.
@@ -160,8 +159,7 @@ Partial Public Class frmMerge
                             Dim cAdvertiser As Advertiser = losAdvertisers.Item(AdvertIndex)
 
                             If Not String.IsNullOrEmpty(cAdvertiser.BannerForeColor) Then
-                                Dim xcolor As New Color
-                                xcolor = Color.White
+                                Dim xcolor As Color = Color.White
                                 If cAdvertiser.BannerForeColor.StartsWith("#") Or cAdvertiser.BannerForeColor.StartsWith("&H") Then
                                     xcolor = System.Drawing.ColorTranslator.FromHtml(cAdvertiser.BannerForeColor.Replace(" ", "").Replace("&H", "#").Trim)
                                 Else
@@ -275,8 +273,8 @@ Partial Public Class frmMerge
 
     Private Sub AdvertLink_MouseEnter(sender As Object, e As EventArgs) Handles llLocationRenmeVia.MouseEnter, lblMotto.MouseEnter, picYouTube.MouseEnter, picInstagram.MouseEnter, llAdvertiserLogoWebsite.MouseEnter, picFacebookRenmeVia.MouseEnter, llAdvertiserName.MouseEnter
         Try
-            Dim sName As String = CType(sender, Control).Name
             Dim c As Control = CType(sender, Control)
+            Dim sName As String = c.Name
             Dim fStyle As FontStyle = c.Font.Style
 
             If fStyle = FontStyle.Bold Then
@@ -301,8 +299,8 @@ Partial Public Class frmMerge
 
     Private Sub AdvertLink_MouseLeave(sender As Object, e As EventArgs) Handles llLocationRenmeVia.MouseLeave, lblMotto.MouseLeave, picYouTube.MouseLeave, picInstagram.MouseLeave, llAdvertiserLogoWebsite.MouseLeave, picFacebookRenmeVia.MouseLeave, llAdvertiserName.MouseLeave
         Try
-            Dim sName As String = CType(sender, Control).Name
             Dim c As Control = CType(sender, Control)
+            Dim sName As String = c.Name
             Dim fStyle As FontStyle = c.Font.Style
 
             If fStyle = FontStyle.Underline Then
